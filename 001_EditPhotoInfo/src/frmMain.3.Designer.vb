@@ -1,0 +1,67 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents puCloseViewer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents puHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlExif As System.Windows.Forms.Panel
+    Friend WithEvents lblGPS As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblWB As System.Windows.Forms.Label
+    Friend WithEvents lblCameraType As System.Windows.Forms.Label
+    Friend WithEvents lblMeteringMode As System.Windows.Forms.Label
+    Friend WithEvents lblExpProg As System.Windows.Forms.Label
+    Friend WithEvents lblFlash As System.Windows.Forms.Label
+    Friend WithEvents lblFocusDistance As System.Windows.Forms.Label
+    Friend WithEvents lblIsoSpeed As System.Windows.Forms.Label
+    Friend WithEvents lblExpBias As System.Windows.Forms.Label
+    Friend WithEvents lblPixels As System.Windows.Forms.Label
+    Friend WithEvents lblExposureTime As System.Windows.Forms.Label
+    Friend WithEvents lblDiafragma As System.Windows.Forms.Label
+    Friend WithEvents mtbExpDate As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents lblExpdate As System.Windows.Forms.Label
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents puNext As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlMain As System.Windows.Forms.Panel
+    Friend WithEvents puOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents puPrevious As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents puMenuViewer As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents pnlViewer As System.Windows.Forms.Panel
+    Friend WithEvents gbExecuteBatch As System.Windows.Forms.GroupBox
+    Friend WithEvents btnAddExifData As System.Windows.Forms.Button
+    Friend WithEvents btnCheckOrientations As System.Windows.Forms.Button
+    Friend WithEvents gbExtensie As System.Windows.Forms.GroupBox
+    Friend WithEvents btnCheckExt As System.Windows.Forms.Button
+    Friend WithEvents rbUpperCaseFileExt As System.Windows.Forms.RadioButton
+    Friend WithEvents rbLowerCaseFileExt As System.Windows.Forms.RadioButton
+    Friend WithEvents chkRemoveUnwantedText As System.Windows.Forms.CheckBox
+    Friend WithEvents edtRemoveInDescr As AW.ExtEditCtrl
+    Friend WithEvents chkChangeCopyright As System.Windows.Forms.CheckBox
+    Friend WithEvents chkChangeAuthor As System.Windows.Forms.CheckBox
+    Friend WithEvents edtCopyright As AW.ExtEditCtrl
+    Friend WithEvents edtAuthor As AW.ExtEditCtrl
+    Friend WithEvents btnExecute As System.Windows.Forms.Button
+    Friend WithEvents gbFilenamePos As System.Windows.Forms.GroupBox
+    Friend WithEvents rbBehind As System.Windows.Forms.RadioButton
+    Friend WithEvents rbReplace As System.Windows.Forms.RadioButton
+    Friend WithEvents rbFront As System.Windows.Forms.RadioButton
+    Friend WithEvents gbPrePostFix As System.Windows.Forms.GroupBox
+    Friend WithEvents lblPostFix As System.Windows.Forms.Label
+    Friend WithEvents edtPostFix As AW.ExtEditCtrl
+    Friend WithEvents edtPreFix As AW.ExtEditCtrl
+    Friend WithEvents lblPreFix As System.Windows.Forms.Label
+    Friend WithEvents gbDateOrNr As System.Windows.Forms.GroupBox
+    Friend WithEvents chkRaiseInitNr As System.Windows.Forms.CheckBox
+    Friend WithEvents rbAddNr As System.Windows.Forms.RadioButton
+    Friend WithEvents edtInitNr As AW.ExtEditCtrl
+    Friend WithEvents lblInitNr As System.Windows.Forms.Label
+    Friend WithEvents rbAddDateNr As System.Windows.Forms.RadioButton
+    Friend WithEvents rbAddDateTime As System.Windows.Forms.RadioButton
+    Friend WithEvents rbAddNothing As System.Windows.Forms.RadioButton
+    Friend WithEvents chkChangeFileDate As System.Windows.Forms.CheckBox
+    Friend WithEvents gbGoogleEarth As System.Windows.Forms.GroupBox
+
+End Class
