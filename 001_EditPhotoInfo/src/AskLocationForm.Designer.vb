@@ -73,7 +73,7 @@ Partial Class AskLocationForm
         Me.edtLat.InputChanged = False
         Me.edtLat.InputRequired = True
         Me.edtLat.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtLat.InputType = AW.ExtEditCtrl.enInputChar.All
+        Me.edtLat.InputType = AW.ExtEditCtrl.enInputChar.AnyChar
         resources.ApplyResources(Me.edtLat, "edtLat")
         Me.edtLat.MaxLength = 32767
         Me.edtLat.MaxValue = ""
@@ -86,7 +86,7 @@ Partial Class AskLocationForm
         Me.edtLon.InputChanged = False
         Me.edtLon.InputRequired = True
         Me.edtLon.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtLon.InputType = AW.ExtEditCtrl.enInputChar.All
+        Me.edtLon.InputType = AW.ExtEditCtrl.enInputChar.AnyChar
         resources.ApplyResources(Me.edtLon, "edtLon")
         Me.edtLon.MaxLength = 32767
         Me.edtLon.MaxValue = ""

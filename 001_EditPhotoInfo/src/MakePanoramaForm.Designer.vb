@@ -109,7 +109,7 @@ Partial Class MakePanoramaForm
         Me.edtExtPanPage.InputChanged = False
         Me.edtExtPanPage.InputRequired = False
         Me.edtExtPanPage.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtExtPanPage.InputType = AW.ExtEditCtrl.enInputChar.icText
+        Me.edtExtPanPage.InputType = AW.ExtEditCtrl.enInputChar.AnyChar
         Me.edtExtPanPage.MaxLength = 32767
         Me.edtExtPanPage.MaxValue = ""
         Me.edtExtPanPage.MinValue = ""
@@ -153,7 +153,7 @@ Partial Class MakePanoramaForm
         Me.edtPanoramascriptsURL.InputChanged = False
         Me.edtPanoramascriptsURL.InputRequired = False
         Me.edtPanoramascriptsURL.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtPanoramascriptsURL.InputType = AW.ExtEditCtrl.enInputChar.icFile
+        Me.edtPanoramascriptsURL.InputType = AW.ExtEditCtrl.enInputChar.URLChar
         Me.edtPanoramascriptsURL.MaxLength = 32767
         Me.edtPanoramascriptsURL.MaxValue = ""
         Me.edtPanoramascriptsURL.MinValue = ""
@@ -211,7 +211,7 @@ Partial Class MakePanoramaForm
         Me.edtDescription.InputChanged = False
         Me.edtDescription.InputRequired = False
         Me.edtDescription.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtDescription.InputType = AW.ExtEditCtrl.enInputChar.icNone
+        Me.edtDescription.InputType = AW.ExtEditCtrl.enInputChar.AnyChar
         Me.edtDescription.MaxLength = 32767
         Me.edtDescription.MaxValue = ""
         Me.edtDescription.MinValue = ""
@@ -238,7 +238,7 @@ Partial Class MakePanoramaForm
         Me.edtQuality.InputChanged = False
         Me.edtQuality.InputRequired = True
         Me.edtQuality.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtQuality.InputType = AW.ExtEditCtrl.enInputChar.icDigit
+        Me.edtQuality.InputType = AW.ExtEditCtrl.enInputChar.PosIntChar
         Me.edtQuality.MaxLength = 32767
         Me.edtQuality.MaxValue = "100"
         Me.edtQuality.MinValue = "1"
@@ -258,7 +258,7 @@ Partial Class MakePanoramaForm
         Me.edtHeight.InputChanged = False
         Me.edtHeight.InputRequired = True
         Me.edtHeight.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtHeight.InputType = AW.ExtEditCtrl.enInputChar.icDigit
+        Me.edtHeight.InputType = AW.ExtEditCtrl.enInputChar.PosIntChar
         Me.edtHeight.MaxLength = 4
         Me.edtHeight.MaxValue = "1920"
         Me.edtHeight.MinValue = "120"

@@ -104,7 +104,7 @@ Partial Class Options
         Me.edtSiteMap.InputChanged = False
         Me.edtSiteMap.InputRequired = False
         Me.edtSiteMap.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtSiteMap.InputType = AW.ExtEditCtrl.enInputChar.cAnyChar
+        Me.edtSiteMap.InputType = AW.ExtEditCtrl.enInputChar.AnyChar
         Me.edtSiteMap.MaxLength = 0
         Me.edtSiteMap.MaxValue = ""
         Me.edtSiteMap.MinValue = "0"
@@ -118,7 +118,7 @@ Partial Class Options
         Me.edtSiteURL.InputChanged = False
         Me.edtSiteURL.InputRequired = False
         Me.edtSiteURL.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtSiteURL.InputType = AW.ExtEditCtrl.enInputChar.cURL
+        Me.edtSiteURL.InputType = AW.ExtEditCtrl.enInputChar.URLChar
         Me.edtSiteURL.MaxLength = 0
         Me.edtSiteURL.MaxValue = ""
         Me.edtSiteURL.MinValue = "0"
@@ -160,7 +160,7 @@ Partial Class Options
         Me.edtLinkText.InputChanged = False
         Me.edtLinkText.InputRequired = True
         Me.edtLinkText.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtLinkText.InputType = AW.ExtEditCtrl.enInputChar.cAnyChar
+        Me.edtLinkText.InputType = AW.ExtEditCtrl.enInputChar.AnyChar
         Me.edtLinkText.MaxLength = 0
         Me.edtLinkText.MaxValue = ""
         Me.edtLinkText.MinValue = "0"
@@ -217,7 +217,7 @@ Partial Class Options
         Me.edtAPIkey.InputChanged = False
         Me.edtAPIkey.InputRequired = False
         Me.edtAPIkey.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtAPIkey.InputType = AW.ExtEditCtrl.enInputChar.cAlphaNumeric2
+        Me.edtAPIkey.InputType = AW.ExtEditCtrl.enInputChar.AnyChar
         resources.ApplyResources(Me.edtAPIkey, "edtAPIkey")
         Me.edtAPIkey.MaxLength = 0
         Me.edtAPIkey.MaxValue = ""
@@ -253,7 +253,7 @@ Partial Class Options
         Me.edtWpImgWidth.InputChanged = False
         Me.edtWpImgWidth.InputRequired = True
         Me.edtWpImgWidth.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtWpImgWidth.InputType = AW.ExtEditCtrl.enInputChar.cNumericInteger
+        Me.edtWpImgWidth.InputType = AW.ExtEditCtrl.enInputChar.PosIntChar
         resources.ApplyResources(Me.edtWpImgWidth, "edtWpImgWidth")
         Me.edtWpImgWidth.MaxLength = 3
         Me.edtWpImgWidth.MaxValue = "999"

@@ -260,7 +260,7 @@ Partial Class frmMain : Inherits System.Windows.Forms.Form
         Me.edtDescr.InputChanged = False
         Me.edtDescr.InputRequired = False
         Me.edtDescr.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtDescr.InputType = AW.ExtEditCtrl.enInputChar.[Default]
+        Me.edtDescr.InputType = AW.ExtEditCtrl.enInputChar.AnyChar
         Me.edtDescr.MaxLength = 32767
         Me.edtDescr.MaxValue = ""
         Me.edtDescr.MinValue = ""
@@ -274,7 +274,7 @@ Partial Class frmMain : Inherits System.Windows.Forms.Form
         Me.edtFile.InputChanged = False
         Me.edtFile.InputRequired = False
         Me.edtFile.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtFile.InputType = AW.ExtEditCtrl.enInputChar.InterpunctieMetGetallen
+        Me.edtFile.InputType = AW.ExtEditCtrl.enInputChar.FileNameChar
         Me.edtFile.MaxLength = 32767
         Me.edtFile.MaxValue = ""
         Me.edtFile.MinValue = ""
@@ -869,7 +869,7 @@ Partial Class frmMain : Inherits System.Windows.Forms.Form
         Me.edtRemoveInDescr.InputChanged = False
         Me.edtRemoveInDescr.InputRequired = True
         Me.edtRemoveInDescr.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtRemoveInDescr.InputType = AW.ExtEditCtrl.enInputChar.[Default]
+        Me.edtRemoveInDescr.InputType = AW.ExtEditCtrl.enInputChar.AnyChar
         resources.ApplyResources(Me.edtRemoveInDescr, "edtRemoveInDescr")
         Me.edtRemoveInDescr.MaxLength = 32767
         Me.edtRemoveInDescr.MaxValue = ""
@@ -882,7 +882,7 @@ Partial Class frmMain : Inherits System.Windows.Forms.Form
         Me.edtCopyright.InputChanged = False
         Me.edtCopyright.InputRequired = True
         Me.edtCopyright.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtCopyright.InputType = AW.ExtEditCtrl.enInputChar.[Default]
+        Me.edtCopyright.InputType = AW.ExtEditCtrl.enInputChar.AnyChar
         resources.ApplyResources(Me.edtCopyright, "edtCopyright")
         Me.edtCopyright.MaxLength = 32767
         Me.edtCopyright.MaxValue = ""
@@ -895,7 +895,7 @@ Partial Class frmMain : Inherits System.Windows.Forms.Form
         Me.edtAuthor.InputChanged = False
         Me.edtAuthor.InputRequired = True
         Me.edtAuthor.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtAuthor.InputType = AW.ExtEditCtrl.enInputChar.[Default]
+        Me.edtAuthor.InputType = AW.ExtEditCtrl.enInputChar.AnyChar
         resources.ApplyResources(Me.edtAuthor, "edtAuthor")
         Me.edtAuthor.MaxLength = 32767
         Me.edtAuthor.MaxValue = ""
@@ -948,7 +948,7 @@ Partial Class frmMain : Inherits System.Windows.Forms.Form
         Me.edtPostFix.InputChanged = False
         Me.edtPostFix.InputRequired = False
         Me.edtPostFix.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtPostFix.InputType = AW.ExtEditCtrl.enInputChar.InterpunctieMetGetallen
+        Me.edtPostFix.InputType = AW.ExtEditCtrl.enInputChar.FileNameChar
         resources.ApplyResources(Me.edtPostFix, "edtPostFix")
         Me.edtPostFix.MaxLength = 32767
         Me.edtPostFix.MaxValue = ""
@@ -961,7 +961,7 @@ Partial Class frmMain : Inherits System.Windows.Forms.Form
         Me.edtPreFix.InputChanged = False
         Me.edtPreFix.InputRequired = False
         Me.edtPreFix.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtPreFix.InputType = AW.ExtEditCtrl.enInputChar.InterpunctieMetGetallen
+        Me.edtPreFix.InputType = AW.ExtEditCtrl.enInputChar.FileNameChar
         resources.ApplyResources(Me.edtPreFix, "edtPreFix")
         Me.edtPreFix.MaxLength = 32767
         Me.edtPreFix.MaxValue = ""
@@ -1000,7 +1000,7 @@ Partial Class frmMain : Inherits System.Windows.Forms.Form
         Me.edtInitNr.InputChanged = False
         Me.edtInitNr.InputRequired = True
         Me.edtInitNr.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtInitNr.InputType = AW.ExtEditCtrl.enInputChar.Getallen
+        Me.edtInitNr.InputType = AW.ExtEditCtrl.enInputChar.PosIntChar
         resources.ApplyResources(Me.edtInitNr, "edtInitNr")
         Me.edtInitNr.MaxLength = 32767
         Me.edtInitNr.MaxValue = ""
@@ -1060,7 +1060,7 @@ Partial Class frmMain : Inherits System.Windows.Forms.Form
         Me.edtGpsOffset.InputChanged = False
         Me.edtGpsOffset.InputRequired = True
         Me.edtGpsOffset.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtGpsOffset.InputType = AW.ExtEditCtrl.enInputChar.GetallenMetTeken
+        Me.edtGpsOffset.InputType = AW.ExtEditCtrl.enInputChar.IntChar
         resources.ApplyResources(Me.edtGpsOffset, "edtGpsOffset")
         Me.edtGpsOffset.MaxLength = 32767
         Me.edtGpsOffset.MaxValue = ""
@@ -1084,7 +1084,7 @@ Partial Class frmMain : Inherits System.Windows.Forms.Form
         Me.edtSubFolder.InputChanged = False
         Me.edtSubFolder.InputRequired = True
         Me.edtSubFolder.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtSubFolder.InputType = AW.ExtEditCtrl.enInputChar.InterpunctieMetGetallen
+        Me.edtSubFolder.InputType = AW.ExtEditCtrl.enInputChar.FileNameChar
         resources.ApplyResources(Me.edtSubFolder, "edtSubFolder")
         Me.edtSubFolder.MaxLength = 32767
         Me.edtSubFolder.MaxValue = ""
@@ -1134,7 +1134,7 @@ Partial Class frmMain : Inherits System.Windows.Forms.Form
         Me.edtFileMask.InputChanged = False
         Me.edtFileMask.InputRequired = True
         Me.edtFileMask.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtFileMask.InputType = AW.ExtEditCtrl.enInputChar.[Default]
+        Me.edtFileMask.InputType = AW.ExtEditCtrl.enInputChar.AnyChar
         resources.ApplyResources(Me.edtFileMask, "edtFileMask")
         Me.edtFileMask.MaxLength = 32767
         Me.edtFileMask.MaxValue = ""

@@ -137,7 +137,7 @@ Partial Class frmSaveImage
         Me.edtPercent.InputChanged = False
         Me.edtPercent.InputRequired = True
         Me.edtPercent.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtPercent.InputType = AW.ExtEditCtrl.enInputChar.ecDigit
+        Me.edtPercent.InputType = AW.ExtEditCtrl.enInputChar.PosIntChar
         Me.edtPercent.MaxLength = 32767
         Me.edtPercent.MaxValue = "100"
         Me.edtPercent.MinValue = "1"
@@ -170,7 +170,7 @@ Partial Class frmSaveImage
         Me.edtWidth.InputChanged = False
         Me.edtWidth.InputRequired = True
         Me.edtWidth.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtWidth.InputType = AW.ExtEditCtrl.enInputChar.ecDigit
+        Me.edtWidth.InputType = AW.ExtEditCtrl.enInputChar.PosIntChar
         Me.edtWidth.MaxLength = 4
         Me.edtWidth.MaxValue = "1920"
         Me.edtWidth.MinValue = "10"
@@ -203,7 +203,7 @@ Partial Class frmSaveImage
         Me.edtQuality.InputChanged = False
         Me.edtQuality.InputRequired = True
         Me.edtQuality.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtQuality.InputType = AW.ExtEditCtrl.enInputChar.ecDigit
+        Me.edtQuality.InputType = AW.ExtEditCtrl.enInputChar.PosIntChar
         Me.edtQuality.MaxLength = 32767
         Me.edtQuality.MaxValue = "100"
         Me.edtQuality.MinValue = "1"
@@ -223,7 +223,7 @@ Partial Class frmSaveImage
         Me.edtHeight.InputChanged = False
         Me.edtHeight.InputRequired = True
         Me.edtHeight.InputRequiredColor = System.Drawing.Color.LightCoral
-        Me.edtHeight.InputType = AW.ExtEditCtrl.enInputChar.ecDigit
+        Me.edtHeight.InputType = AW.ExtEditCtrl.enInputChar.PosIntChar
         Me.edtHeight.MaxLength = 4
         Me.edtHeight.MaxValue = "1920"
         Me.edtHeight.MinValue = "10"

@@ -1,0 +1,22 @@
+Namespace My
+    ' The following events are available for MyApplication:
+    ' Startup: Raised when the application starts, before the startup form is created.
+    ' StartupNextInstance: Raised when launching a single-instance application and the application is already active.
+    Partial Friend Class MyApplication
+
+        ''' <summary>
+        ''' The photo path given as first argument is read by frmMain_Load.
+        ''' </summary>
+        Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As ApplicationServices.StartupEventArgs) Handles Me.Startup
+            If e.CommandLine.Count > 0 Then My.Settings.CmdLineArg = e.CommandLine(0)
+        End Sub
+
+        ''' <summary>
+        ''' A second start hands its photo path to this instance; frmMain_Activated shows it.
+        ''' </summary>
+        Private Sub MyApplication_StartupNextInstance(ByVal sender As Object, ByVal e As ApplicationServices.StartupNextInstanceEventArgs) Handles Me.StartupNextInstance
+            If e.CommandLine.Count > 0 Then My.Settings.CmdLineArg = e.CommandLine(0)
+        End Sub
+
+    End Class
+End Namespace
