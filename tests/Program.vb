@@ -1,0 +1,53 @@
+Imports EditPhotoInfo
+
+''' <summary>
+''' Starts the program's main window as My.MyApplication does (its default instance) and makes the
+''' photo folders the tests work on.
+''' </summary>
+Module Program
+    ''' <summary>
+    ''' My.Application.Info describes the entry assembly, which is the test runner here: it is pointed
+    ''' at the program, as it is when the program runs itself.
+    ''' </summary>
+    Sub New()
+        GetType(ApplicationServices.ApplicationBase).GetField("m_AssemblyInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            SetValue(EditPhotoInfo.My.MyProject.Application, New ApplicationServices.AssemblyInfo(GetType(frmMain).Assembly))
+    End Sub
+
+    Public ReadOnly Property Settings As EditPhotoInfo.My.MySettings
+        Get
+            Return EditPhotoInfo.My.MySettings.Default
+        End Get
+    End Property
+
+    ''' <summary>The test photo: 64 x 48, EXIF with description, date, author, GPS...</summary>
+    Public ReadOnly SamplePhoto As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "photo.jpg")
+
+    ''' <summary>
+    ''' Shows the main window with the photo folder set; the notice of a first start is answered
+    ''' with OK, as the user does.
+    ''' </summary>
+    Function Start(Optional ByVal Folder As String = Nothing) As frmMain
+        If Folder IsNot Nothing Then Settings.WorkingDir = Folder
+        If Settings.LastVersionNr <> EditPhotoInfo.My.MyProject.Application.Info.Version.ToString Then Answer(DialogResult.OK)
+        Dim F As frmMain = EditPhotoInfo.My.MyProject.Forms.frmMain
+        F.Show()
+        Pump()
+        Return F
+    End Function
+
+    Sub Quit(ByVal F As frmMain)
+        F.Close()
+        Pump()
+    End Sub
+
+    ''' <summary>A new folder holding copies of the sample photo under the given names.</summary>
+    Function PhotoFolder(ParamArray Names() As String) As String
+        Dim Folder As String = Path.Combine(Path.GetTempPath, "epi-" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        Directory.CreateDirectory(Folder)
+        For Each Name As String In Names
+            File.Copy(SamplePhoto, Path.Combine(Folder, Name))
+        Next
+        Return Folder
+    End Function
+End Module

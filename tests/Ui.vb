@@ -1,0 +1,83 @@
+Imports System.Reflection
+
+''' <summary>
+''' Drives the program's forms inside the test process: answers the modal windows (message boxes and
+''' dialogs) they open, as a user would, and calls their handlers.
+''' </summary>
+Module Ui
+    Private ReadOnly Answers As New Queue(Of Action(Of Form))
+    Private WithEvents Tick As New Timer With {.Interval = 40}
+    ''' <summary>The texts of the modal windows answered, in order.</summary>
+    Public ReadOnly Seen As New List(Of String)
+
+    ''' <summary>Queues one answer for each next modal window: the button with that result.</summary>
+    Sub Answer(ParamArray Results() As DialogResult)
+        For Each Result As DialogResult In Results
+            Dim R As DialogResult = Result
+            AnswerWith(Sub(F) Press(F, R))
+        Next
+    End Sub
+
+    ''' <summary>Queues an action on the next modal window; it must close the window itself.</summary>
+    Sub AnswerWith(ByVal Act As Action(Of Form))
+        Answers.Enqueue(Act)
+        Tick.Start()
+    End Sub
+
+    ''' <summary>Presses the button of the window that gives Result, or else sets the result.</summary>
+    Sub Press(ByVal F As Form, ByVal Result As DialogResult)
+        For Each B As Button In AllControls(F).OfType(Of Button)()
+            If B.DialogResult = Result And B.Enabled Then
+                B.PerformClick()
+                Exit Sub
+            End If
+        Next
+        F.DialogResult = Result
+    End Sub
+
+    Function AllControls(ByVal Parent As Control) As List(Of Control)
+        Dim Result As New List(Of Control)
+        For Each C As Control In Parent.Controls
+            Result.Add(C)
+            Result.AddRange(AllControls(C))
+        Next
+        Return Result
+    End Function
+
+    Private Sub Tick_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Tick.Tick
+        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
+            If F.Modal AndAlso F.Visible AndAlso F.Tag IsNot "answered" Then
+                F.Tag = "answered"
+                Seen.Add(F.Text & ": " & String.Join(" ", AllControls(F).Select(Function(C) C.Text)))
+                If Answers.Count = 0 Then
+                    ' A window that no test expected is closed, and the test sees it in Seen.
+                    Press(F, DialogResult.Cancel)
+                Else
+                    Answers.Dequeue()(F)
+                End If
+                Exit For
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Calls a handler of a form or control, such as "btnExecute_Click".</summary>
+    Sub CallHandler(ByVal Target As Object, ByVal Name As String)
+        Target.GetType.GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(Target, {Target, EventArgs.Empty})
+    End Sub
+
+    Function Field(ByVal Target As Object, ByVal Name As String) As Object
+        Return Target.GetType.GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Target)
+    End Function
+
+    Sub SetField(ByVal Target As Object, ByVal Name As String, ByVal Value As Object)
+        Target.GetType.GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Target, Value)
+    End Sub
+
+    ''' <summary>Lets the forms handle their pending messages.</summary>
+    Sub Pump(Optional ByVal Times As Integer = 5)
+        For i As Integer = 1 To Times
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Next
+    End Sub
+End Module
