@@ -61,7 +61,7 @@ Public Class ExifWorks
     Public Sub New(ByVal FileSpec As String)
         _FileSpec = FileSpec
         _Data = File.ReadAllBytes(FileSpec)
-        _Image = New Bitmap(New MemoryStream(_Data))
+        _Image = CType(Drawing.Image.FromStream(New MemoryStream(_Data)), Bitmap)
         ReadExifSegment()
     End Sub
 
