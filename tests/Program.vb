@@ -28,6 +28,10 @@ Module Program
     ''' with OK, as the user does.
     ''' </summary>
     Function Start(Optional ByVal Folder As String = Nothing) As frmMain
+        ' A window that a failed test left open is closed first.
+        For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList
+            Open.Close()
+        Next
         If Folder IsNot Nothing Then Settings.WorkingDir = Folder
         If Settings.LastVersionNr <> EditPhotoInfo.My.MyProject.Application.Info.Version.ToString Then Answer(DialogResult.OK)
         Dim F As frmMain = EditPhotoInfo.My.MyProject.Forms.frmMain
@@ -39,6 +43,7 @@ Module Program
     Sub Quit(ByVal F As frmMain)
         F.Close()
         Pump()
+        Assert.True(F.IsDisposed, "The main window did not close: " & String.Join(" | ", Seen))
     End Sub
 
     ''' <summary>A new folder holding copies of the sample photo under the given names.</summary>

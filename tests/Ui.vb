@@ -35,6 +35,13 @@ Module Ui
         F.DialogResult = Result
     End Sub
 
+    ''' <summary>Answers a file dialog: types the path as the file name and opens it.</summary>
+    Sub ChooseFile(ByVal Dialog As Form, ByVal FileSpec As String)
+        Dim Controls As List(Of Control) = AllControls(Dialog)
+        Controls.OfType(Of ComboBox).First.Text = FileSpec
+        Controls.OfType(Of Button).First(Function(B) B.Text.Replace("&", "") = "Open").PerformClick()
+    End Sub
+
     Function AllControls(ByVal Parent As Control) As List(Of Control)
         Dim Result As New List(Of Control)
         For Each C As Control In Parent.Controls
@@ -48,7 +55,9 @@ Module Ui
         For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
             If F.Modal AndAlso F.Visible AndAlso F.Tag IsNot "answered" Then
                 F.Tag = "answered"
-                Seen.Add(F.Text & ": " & String.Join(" ", AllControls(F).Select(Function(C) C.Text)))
+                ' A message box draws its text itself; Mono keeps it in the field msgbox_text.
+                Dim Message As FieldInfo = F.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Seen.Add(F.Text & ": " & If(Message Is Nothing, String.Join(" ", AllControls(F).Select(Function(C) C.Text)), CStr(Message.GetValue(F))))
                 If Answers.Count = 0 Then
                     ' A window that no test expected is closed, and the test sees it in Seen.
                     Press(F, DialogResult.Cancel)

@@ -1,0 +1,84 @@
+Imports EditPhotoInfo
+
+<Collection("UI")>
+Public Class MainPanelTests
+
+    Private Shared Function Exif(ByVal Photo As String) As ExifWorks
+        Return New ExifWorks(Photo)
+    End Function
+
+    <Fact>
+    Public Sub M3_AuthorCopyrightAndUnwantedDescriptionRules()
+        Dim Folder As String = PhotoFolder("a.jpg", "b.jpg")
+        Dim EW As ExifWorks = Exif(Path.Combine(Folder, "b.jpg"))
+        EW.Description = "Harbour" & vbTab & vbLf & " "
+        EW.ExifDataSaved(Path.Combine(Folder, "b2.tmp"))
+        EW.Dispose()
+        File.Copy(Path.Combine(Folder, "b2.tmp"), Path.Combine(Folder, "b.jpg"), True)
+        File.Delete(Path.Combine(Folder, "b2.tmp"))
+        Dim F As frmMain = Start(Folder)
+        F.rbAddNothing.Checked = True
+        F.chkChangeFileDate.Checked = False
+        F.chkChangeAuthor.Checked = True
+        F.edtAuthor.Text = "New Author"
+        F.chkChangeCopyright.Checked = True
+        F.edtCopyright.Text = "© New"
+        F.chkRemoveUnwantedText.Checked = True
+        F.edtRemoveInDescr.Text = "noon"
+        F.btnExecute.PerformClick()
+        Pump()
+        Quit(F)
+        EW = Exif(Path.Combine(Folder, "a.jpg"))
+        ' The description with the unwanted text is cleared; the other one loses its control characters.
+        Assert.Equal({"", "New Author", "© New"}, {EW.Description, EW.Artist, EW.Copyright})
+        EW.Dispose()
+        EW = Exif(Path.Combine(Folder, "b.jpg"))
+        Assert.Equal({"Harbour", "New Author", "© New"}, {EW.Description, EW.Artist, EW.Copyright})
+        EW.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub M3_RenameByDateAndTimeWithCorrespondingFilesAndFileDate()
+        Dim Folder As String = PhotoFolder("IMG_1.jpg")
+        File.WriteAllText(Path.Combine(Folder, "IMG_1.xmp"), "side car")
+        Dim F As frmMain = Start(Folder)
+        F.rbAddDateTime.Checked = True
+        F.rbReplace.Checked = True
+        F.edtPreFix.Text = "P"
+        F.edtPostFix.Text = ""
+        F.chkChangeFileDate.Checked = True
+        F.chkRenameCorrespondingFiles.Checked = True
+        F.chkChangeAuthor.Checked = False
+        F.chkChangeCopyright.Checked = False
+        F.chkRemoveUnwantedText.Checked = False
+        F.btnExecute.PerformClick()
+        Pump()
+        Quit(F)
+        Dim Renamed As String = Path.Combine(Folder, "P150704_1345.jpg")
+        Assert.True(File.Exists(Renamed))
+        Assert.True(File.Exists(Path.Combine(Folder, "P150704_1345.xmp")))
+        Assert.Equal(New DateTime(2015, 7, 4, 13, 45, 10), File.GetLastWriteTime(Renamed))
+    End Sub
+
+    <Fact>
+    Public Sub M6_GpxTrackGivesThePhotoTheInterpolatedPosition()
+        Dim Folder As String = PhotoFolder("a.jpg")
+        Dim Gpx As String = Path.Combine(Folder, "track.gpx")
+        File.WriteAllText(Gpx, "<?xml version=""1.0""?><gpx><trk><trkseg>" &
+            "<trkpt lat=""52.0"" lon=""4.0""><time>2015-07-04T13:44:50</time></trkpt>" &
+            "<trkpt lat=""52.2"" lon=""4.2""><time>2015-07-04T13:45:10</time></trkpt>" &
+            "</trkseg></trk></gpx>")
+        Dim F As frmMain = Start(Folder)
+        ' The photo's clock ran 10 s ahead of the GPS.
+        F.edtGpsOffset.Text = "10"
+        AnswerWith(Sub(Dialog) ChooseFile(Dialog, Gpx))
+        F.btnAddLocations.PerformClick()
+        Pump()
+        Quit(F)
+        Dim EW As ExifWorks = Exif(Path.Combine(Folder, "a.jpg"))
+        Assert.Equal("52.100000", EW.GetGpsCoord(True, ExifWorks.enGpsFormat.GoogleFormat))
+        Assert.Equal("4.100000", EW.GetGpsCoord(False, ExifWorks.enGpsFormat.GoogleFormat))
+        EW.Dispose()
+    End Sub
+
+End Class
