@@ -8,6 +8,31 @@ Public Class MainPanelTests
     End Function
 
     <Fact>
+    Public Sub M1_BrowseChoosesThePhotoFolderAndTheFileMaskRecounts()
+        Dim Trip As String = PhotoFolder("c.jpg", "d.jpg", "e.png")
+        Dim Empty As String = PhotoFolder("notes.txt")
+        Dim F As frmMain = Start(PhotoFolder("a.jpg"))
+        AnswerWith(Sub(Dialog) ChooseFile(Dialog, Path.Combine(Trip, "c.jpg")))
+        F.btnBrowse.PerformClick()
+        Pump()
+        Assert.Equal(Trip, F.lblSrcFolder.Text)
+        Assert.Equal("2", F.lblNrofPictures.Text)
+        Assert.Equal(Path.GetFileName(Trip), F.txtTripName.Text)
+        Assert.Contains(Trip, F.Text)
+        ' A folder without pictures is refused: the photo folder stays.
+        AnswerWith(Sub(Dialog) ChooseFile(Dialog, Path.Combine(Empty, "notes.txt")))
+        F.btnBrowse.PerformClick()
+        Pump()
+        Assert.Equal(Trip, F.lblSrcFolder.Text)
+        Assert.Equal(Trip, Settings.WorkingDir)
+
+        F.edtFileMask.Text = "*.*"
+        CallHandler(F.edtFileMask, "OnValidated")
+        Assert.Equal("3", F.lblNrofPictures.Text)
+        Quit(F)
+    End Sub
+
+    <Fact>
     Public Sub M3_AuthorCopyrightAndUnwantedDescriptionRules()
         Dim Folder As String = PhotoFolder("a.jpg", "b.jpg")
         Dim EW As ExifWorks = Exif(Path.Combine(Folder, "b.jpg"))

@@ -24,16 +24,16 @@ Module Program
     Public ReadOnly SamplePhoto As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "photo.jpg")
 
     ''' <summary>
-    ''' Shows the main window with the photo folder set; the notice of a first start is answered
-    ''' with OK, as the user does.
+    ''' Shows the main window with the photo folder set; the notice of a first start of this
+    ''' version is answered as the user does, with OK unless Notice says otherwise.
     ''' </summary>
-    Function Start(Optional ByVal Folder As String = Nothing) As frmMain
+    Function Start(Optional ByVal Folder As String = Nothing, Optional ByVal Notice As DialogResult = DialogResult.OK) As frmMain
         ' A window that a failed test left open is closed first.
         For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList
             Open.Close()
         Next
         If Folder IsNot Nothing Then Settings.WorkingDir = Folder
-        If Settings.LastVersionNr <> EditPhotoInfo.My.MyProject.Application.Info.Version.ToString Then Answer(DialogResult.OK)
+        If Settings.LastVersionNr <> EditPhotoInfo.My.MyProject.Application.Info.Version.ToString Then Answer(Notice)
         Dim F As frmMain = EditPhotoInfo.My.MyProject.Forms.frmMain
         F.Show()
         Pump()

@@ -38,7 +38,7 @@ Module Ui
     ''' <summary>Answers a file dialog: types the path as the file name and opens it.</summary>
     Sub ChooseFile(ByVal Dialog As Form, ByVal FileSpec As String)
         Dim Controls As List(Of Control) = AllControls(Dialog)
-        Controls.OfType(Of ComboBox).First.Text = FileSpec
+        Controls.OfType(Of ComboBox).First(Function(C) C.GetType Is GetType(ComboBox) AndAlso C.DropDownStyle = ComboBoxStyle.DropDown).Text = FileSpec
         Controls.OfType(Of Button).First(Function(B) B.Text.Replace("&", "") = "Open").PerformClick()
     End Sub
 
@@ -51,10 +51,14 @@ Module Ui
         Return Result
     End Function
 
+    ''' <summary>The windows answered while they show; a dialog shown again is answered again.</summary>
+    Private ReadOnly Answered As New HashSet(Of Form)
+
     Private Sub Tick_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Tick.Tick
+        Answered.RemoveWhere(Function(F) Not F.Visible)
         For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
-            If F.Modal AndAlso F.Visible AndAlso F.Tag IsNot "answered" Then
-                F.Tag = "answered"
+            If F.Modal AndAlso F.Visible AndAlso Not Answered.Contains(F) Then
+                Answered.Add(F)
                 ' A message box draws its text itself; Mono keeps it in the field msgbox_text.
                 Dim Message As FieldInfo = F.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Seen.Add(F.Text & ": " & If(Message Is Nothing, String.Join(" ", AllControls(F).Select(Function(C) C.Text)), CStr(Message.GetValue(F))))
@@ -69,9 +73,16 @@ Module Ui
         Next
     End Sub
 
-    ''' <summary>Calls a handler of a form or control, such as "btnExecute_Click".</summary>
-    Sub CallHandler(ByVal Target As Object, ByVal Name As String)
-        Target.GetType.GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(Target, {Target, EventArgs.Empty})
+    ''' <summary>
+    ''' Calls a handler of a form or control, such as "mtbExpDate_Leave", or raises an event through
+    ''' its On... method, such as "OnValidated".
+    ''' </summary>
+    Sub CallHandler(ByVal Target As Object, ByVal Name As String, Optional ByVal Args As EventArgs = Nothing)
+        Dim Method As MethodInfo = Target.GetType.GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
+        Dim Arguments() As Object = {Target, If(Args, EventArgs.Empty)}
+        ' An On... method raises the event itself and takes only its arguments.
+        If Method.GetParameters.Length = 1 Then Arguments = {Arguments(1)}
+        Method.Invoke(Target, Arguments)
     End Sub
 
     Function Field(ByVal Target As Object, ByVal Name As String) As Object

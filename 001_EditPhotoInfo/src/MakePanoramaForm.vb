@@ -886,6 +886,7 @@ Public Class MakePanoramaForm
     End Sub
 
     Private Sub btnHelpMain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelpMain.Click
+        frmMain.ShowHelpfile("Panorama")
     End Sub
 
     Public Sub New()

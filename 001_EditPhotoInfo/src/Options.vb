@@ -143,17 +143,21 @@ Public Class Options
     End Sub
 
     Private Sub ShowHelpfile(ByVal Bookmark As String)
+        frmMain.ShowHelpfile(Bookmark)
     End Sub
 
     Private Sub Options_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyClass.KeyDown
         If e.KeyCode = Keys.F1 Then
             If edtWpImgWidth.Focused Then
+                ShowHelpfile("WpImgWidth")
                 Exit Sub
             End If
+            ShowHelpfile("Options")
         End If
     End Sub
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
+        ShowHelpfile("Options")
     End Sub
 
     Private Sub btnSiteMap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSiteMap.Click

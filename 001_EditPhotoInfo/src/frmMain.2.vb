@@ -305,7 +305,7 @@ Partial Public Class frmMain
       _DataChanged = False
    End Sub
 
-   Private Sub ShowHelpfile(ByVal Bookmark As String)
+   Friend Sub ShowHelpfile(ByVal Bookmark As String)
       ' A Dutch UI culture gets the Dutch help page; every other culture gets the English one.
       If Thread.CurrentThread.CurrentUICulture.TwoLetterISOLanguageName = "nl" Then
          System.Diagnostics.Process.Start("https://www.welnonex.nl/Download/EditPhotoInfo/Help/LeesMij.htm")

@@ -277,8 +277,8 @@ Partial Public Class frmMain
                 End If
                 lblSrcFolder.Text = _WorkingDir
                 ' The trip name is the last path segment. Example: "C:\Photos\Rome" has its last
-                ' "\" at 9, so Substring(10, 4) gives "Rome".
-                i = _WorkingDir.LastIndexOf("\") + 1
+                ' separator at 9, so Substring(10, 4) gives "Rome".
+                i = _WorkingDir.LastIndexOf(Path.DirectorySeparatorChar) + 1
                 txtTripName.Text = _WorkingDir.Substring(i, _WorkingDir.Length - i)
             End If
             ToolTip1.SetToolTip(lblSrcFolder, RM.GetString("vtxFotoFolderTip") & _WorkingDir)
@@ -690,19 +690,19 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub rbAddNothing_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbAddNothing_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbAddNothing.CheckedChanged
         _AddToFileName = enuAddToFileName.addNothing
     End Sub
 
-    Private Sub rbAddDateTime_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbAddDateTime_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbAddDateTime.CheckedChanged
         _AddToFileName = enuAddToFileName.addDateTime
     End Sub
 
-    Private Sub rbAddDateNr_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbAddDateNr_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbAddDateNr.CheckedChanged
         _AddToFileName = enuAddToFileName.addDateNr
     End Sub
 
-    Private Sub rbAddNr_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbAddNr_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbAddNr.CheckedChanged
         _AddToFileName = enuAddToFileName.addNr
     End Sub
 

@@ -289,7 +289,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub edtFileMask_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub edtFileMask_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edtFileMask.Validated
         SrcFolderHasImages(_WorkingDir)
     End Sub
 
@@ -455,9 +455,9 @@ Partial Public Class frmMain
                 If .ShowDialog = System.Windows.Forms.DialogResult.OK Then
                     Foldername = Path.GetDirectoryName(.FileName)
                     imgFileSpec = .FileName
-                    ' The chosen file must sit in a folder whose path contains "\slides" after the
-                    ' first character.
-                    ValidFile = Foldername.LastIndexOf("\slides") > 0
+                    ' The chosen file must sit in a folder whose path contains a separator and "slides"
+                    ' after the first character, such as "\slides" on Windows.
+                    ValidFile = Foldername.LastIndexOf(Path.DirectorySeparatorChar & "slides") > 0
                     If Not ValidFile Then
                         MsgBox(String.Format(RM.GetString("vtxInvalidSlidesFolder"), Foldername), MsgBoxStyle.Exclamation)
                         ' Returns False with imgFileSpec already set. WebPageMade compares it with

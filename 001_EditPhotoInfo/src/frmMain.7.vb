@@ -395,9 +395,9 @@ Partial Public Class frmMain
         Kml = SR.ReadToEnd
         SR.Close()
         Kml = Kml.Replace("@Name", txtTripName.Text)
-        I = My.Settings.AlbumFolder.LastIndexOf("\")
-        ' KmlDir is the text before the last backslash of AlbumFolder, so map.kml goes in its
-        ' parent folder. AlbumFolder must contain a backslash, or Substring throws.
+        I = My.Settings.AlbumFolder.LastIndexOf(IO.Path.DirectorySeparatorChar)
+        ' KmlDir is the text before the last folder separator of AlbumFolder, so map.kml goes in its
+        ' parent folder. AlbumFolder must contain a separator, or Substring throws.
         KmlDir = My.Settings.AlbumFolder.Substring(0, I)
         AlbumDir = My.Settings.AlbumFolder
         ' ConvPathToURL can map only paths that contain SiteMap, so in server mode the album must
@@ -528,7 +528,7 @@ Partial Public Class frmMain
         If Not (My.Settings.AlbumFolder.Length = 0 Or Not My.Computer.FileSystem.DirectoryExists(My.Settings.AlbumFolder)) Then
             If _CtrlKeyDown Then
                 _CtrlKeyDown = False
-                P = My.Settings.AlbumFolder.LastIndexOf("\slides")
+                P = My.Settings.AlbumFolder.LastIndexOf(IO.Path.DirectorySeparatorChar & "slides")
                 ' Ctrl-click opens the folder above "\slides" when AlbumFolder has that part.
                 ' Otherwise it opens IndexFolder, if IndexFolder exists.
                 If P > 0 Then

@@ -117,7 +117,7 @@ Partial Public Class frmMain
             ElseIf My.Settings.AlbumFolder.Length <> 0 And _
                 My.Computer.FileSystem.DirectoryExists(My.Settings.AlbumFolder) Then
                 ' Example: "D:\web\album\slides" opens at "D:\web\album".
-                p = My.Settings.AlbumFolder.LastIndexOf("\slides")
+                p = My.Settings.AlbumFolder.LastIndexOf(Path.DirectorySeparatorChar & "slides")
                 If p > 0 Then
                     .InitialDirectory = My.Settings.AlbumFolder.Substring(0, p)
                 Else

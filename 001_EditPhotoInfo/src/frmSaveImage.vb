@@ -46,6 +46,7 @@ Public Class frmSaveImage
     End Function
 
     Private Sub btnHelpMain_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelpMain.Click
+        frmMain.ShowHelpfile("SaveImage")
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
