@@ -5,14 +5,6 @@ Imports EditPhotoInfo
 ''' photo folders the tests work on.
 ''' </summary>
 Module Program
-    ''' <summary>
-    ''' My.Application.Info describes the entry assembly, which is the test runner here: it is pointed
-    ''' at the program, as it is when the program runs itself.
-    ''' </summary>
-    Sub New()
-        GetType(ApplicationServices.ApplicationBase).GetField("m_AssemblyInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            SetValue(EditPhotoInfo.My.MyProject.Application, New ApplicationServices.AssemblyInfo(GetType(frmMain).Assembly))
-    End Sub
 
     Public ReadOnly Property Settings As EditPhotoInfo.My.MySettings
         Get
@@ -56,3 +48,19 @@ Module Program
         Return Folder
     End Function
 End Module
+
+''' <summary>
+''' Made before the first test of the UI collection: My.Application.Info describes the entry assembly,
+''' which is the test runner here, so it is pointed at the program, as it is when the program runs.
+''' </summary>
+Public Class ProgramInfo
+    Public Sub New()
+        GetType(ApplicationServices.ApplicationBase).GetField("m_AssemblyInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            SetValue(EditPhotoInfo.My.MyProject.Application, New ApplicationServices.AssemblyInfo(GetType(frmMain).Assembly))
+    End Sub
+End Class
+
+<CollectionDefinition("UI")>
+Public Class UiCollection
+    Implements ICollectionFixture(Of ProgramInfo)
+End Class

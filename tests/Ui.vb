@@ -35,11 +35,31 @@ Module Ui
         F.DialogResult = Result
     End Sub
 
-    ''' <summary>Answers a file dialog: types the path as the file name and opens it.</summary>
+    ''' <summary>
+    ''' Types a text into an edit control as a user does and leaves it: its check runs (Validating),
+    ''' then the form's Validated handler. False when the control kept the focus for a correction.
+    ''' </summary>
+    Function Type(ByVal Edit As AW.ExtEditCtrl, ByVal Text As String) As Boolean
+        Dim Box As Control = Edit.Controls(0)
+        Box.Text = Text
+        Dim Args As New ComponentModel.CancelEventArgs
+        CallHandler(Box, "OnValidating", Args)
+        If Args.Cancel Then Return False
+        CallHandler(Edit, "OnValidated")
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Answers a file dialog with the chosen file, as its Open button does. Mono's dialog is a form
+    ''' whose field owner holds the FileDialog. Its Open button is not pressed: closing its file list
+    ''' was seen to hang (a lock in MWFFileView's thumbnail thread).
+    ''' </summary>
     Sub ChooseFile(ByVal Dialog As Form, ByVal FileSpec As String)
-        Dim Controls As List(Of Control) = AllControls(Dialog)
-        Controls.OfType(Of ComboBox).First(Function(C) C.GetType Is GetType(ComboBox) AndAlso C.DropDownStyle = ComboBoxStyle.DropDown).Text = FileSpec
-        Controls.OfType(Of Button).First(Function(B) B.Text.Replace("&", "") = "Open").PerformClick()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim Owner As FileDialog = CType(Dialog.GetType.GetField("owner", Flags).GetValue(Dialog), FileDialog)
+        Owner.FileName = FileSpec
+        GetType(FileDialog).GetField("disable_form_closed_event", Flags).SetValue(Owner, True)
+        Dialog.DialogResult = DialogResult.OK
     End Sub
 
     Function AllControls(ByVal Parent As Control) As List(Of Control)
@@ -66,7 +86,17 @@ Module Ui
                     ' A window that no test expected is closed, and the test sees it in Seen.
                     Press(F, DialogResult.Cancel)
                 Else
-                    Answers.Dequeue()(F)
+                    ' Posted, so that a window the answer opens in turn is answered too. An answer that
+                    ' fails closes its window, so that the test goes on and fails on what it checks.
+                    Dim Act As Action(Of Form) = Answers.Dequeue()
+                    F.BeginInvoke(New Action(Sub()
+                                                 Try
+                                                     Act(F)
+                                                 Catch ex As Exception
+                                                     Seen.Add("answer failed: " & ex.Message)
+                                                     F.DialogResult = DialogResult.Cancel
+                                                 End Try
+                                             End Sub))
                 End If
                 Exit For
             End If

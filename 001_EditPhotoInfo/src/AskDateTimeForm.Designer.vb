@@ -48,7 +48,6 @@ Partial Class AskDateTimeForm
         'OK_Button
         '
         resources.ApplyResources(Me.OK_Button, "OK_Button")
-        Me.OK_Button.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.OK_Button.Name = "OK_Button"
         Me.ToolTip1.SetToolTip(Me.OK_Button, resources.GetString("OK_Button.ToolTip"))
         '

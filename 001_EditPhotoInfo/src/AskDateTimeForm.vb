@@ -77,9 +77,6 @@ Public Class AskDateTimeForm
                     _DataChanged = False ' Continue with default default DateTimeStr
                 Else
                     mtbExpDate.Focus() ' Continue with Value entry 
-                    ' OK_Button has DialogResult OK, so the form closes after this handler
-                    ' returns. This flag makes FormClosing cancel that one close.
-                    _CancelClose = True
                     Exit Sub
                 End If
             End If

@@ -47,13 +47,11 @@ Partial Class AskLocationForm
         'Past_Button
         '
         resources.ApplyResources(Me.Past_Button, "Past_Button")
-        Me.Past_Button.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Past_Button.Name = "Past_Button"
         '
         'OK_Button
         '
         resources.ApplyResources(Me.OK_Button, "OK_Button")
-        Me.OK_Button.DialogResult = System.Windows.Forms.DialogResult.Yes
         Me.OK_Button.Name = "OK_Button"
         '
         'Cancel_Button

@@ -94,8 +94,8 @@ Public Class AskLocationForm
     End Function
 
     ''' <summary>
-    ''' Handles both buttons. Paste returns Yes and OK returns OK, and these values replace the
-    ''' results set on the buttons in the designer.
+    ''' Handles both buttons. Paste returns Yes and OK returns OK; a refused entry keeps the dialog
+    ''' open.
     ''' </summary>
     Private Sub OK_Button_Click(sender As System.Object, e As System.EventArgs) Handles OK_Button.Click, Past_Button.Click
         If ExtEditCtrl.DataChanged Then

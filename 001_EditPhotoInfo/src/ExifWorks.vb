@@ -52,6 +52,7 @@ Public Class ExifWorks
     Private ReadOnly _FileSpec As String
     Private ReadOnly _Data() As Byte
     Private _Image As Bitmap
+    Private ReadOnly _Width, _Height As Integer
     Private ReadOnly _Ifds() As SortedDictionary(Of Integer, Tag) = {New SortedDictionary(Of Integer, Tag), New SortedDictionary(Of Integer, Tag), New SortedDictionary(Of Integer, Tag)}
     Private _ErrorMsg As String = ""
 
@@ -62,6 +63,8 @@ Public Class ExifWorks
         _FileSpec = FileSpec
         _Data = File.ReadAllBytes(FileSpec)
         _Image = CType(Drawing.Image.FromStream(New MemoryStream(_Data)), Bitmap)
+        _Width = _Image.Width
+        _Height = _Image.Height
         ReadExifSegment()
     End Sub
 
@@ -77,15 +80,16 @@ Public Class ExifWorks
         End Get
     End Property
 
+    ''' <summary>The pixel size stays known after Dispose.</summary>
     Public ReadOnly Property Width() As Integer
         Get
-            Return _Image.Width
+            Return _Width
         End Get
     End Property
 
     Public ReadOnly Property Height() As Integer
         Get
-            Return _Image.Height
+            Return _Height
         End Get
     End Property
 
