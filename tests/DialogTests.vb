@@ -3,6 +3,7 @@ Imports EditPhotoInfo
 
 <Collection("UI")>
 Public Class DialogTests
+    Inherits UiTest
 
     <Fact>
     Public Sub M10_AChangedOptionIsSavedAndCancelKeepsTheOldValue()

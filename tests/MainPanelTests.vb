@@ -2,6 +2,7 @@ Imports EditPhotoInfo
 
 <Collection("UI")>
 Public Class MainPanelTests
+    Inherits UiTest
 
     Private Shared Function Exif(ByVal Photo As String) As ExifWorks
         Return New ExifWorks(Photo)

@@ -60,6 +60,13 @@ Public Class ProgramInfo
     End Sub
 End Class
 
+''' <summary>A test of the program's windows starts from the default settings.</summary>
+Public MustInherit Class UiTest
+    Public Sub New()
+        Settings.Reset()
+    End Sub
+End Class
+
 <CollectionDefinition("UI")>
 Public Class UiCollection
     Implements ICollectionFixture(Of ProgramInfo)

@@ -3,6 +3,7 @@ Imports EditPhotoInfo
 
 <Collection("UI")>
 Public Class StartTests
+    Inherits UiTest
 
     <Fact>
     Public Sub S1_StartShowsTheNoticeRestoresSettingsAndWritesTheLog()

@@ -2,6 +2,7 @@ Imports EditPhotoInfo
 
 <Collection("UI")>
 Public Class ViewerTests
+    Inherits UiTest
 
     ''' <summary>Starts the program on the folder and opens the viewer on its first photo.</summary>
     Private Function OpenViewer(ByVal Folder As String) As frmMain
@@ -45,6 +46,79 @@ Public Class ViewerTests
         For Each Name As String In {"a.jpg", "b.jpg", "c.jpg"}
             Dim EW As New ExifWorks(Path.Combine(Folder, Name))
             Assert.Equal("2015:07:04 14:45:10", EW.DateTimeOrgStr)
+            EW.Dispose()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub V8_DeleteSendsThePhotoAndItsCorrespondingFilesToTheTrash()
+        Dim Folder As String = PhotoFolder("a.jpg", "b.jpg")
+        File.WriteAllText(Path.Combine(Folder, "a.xmp"), "a")
+        File.WriteAllText(Path.Combine(Folder, "b.xmp"), "b")
+        Settings.kRenameCorrespondingFiles = True
+        Dim F As frmMain = OpenViewer(Folder)
+        Dim Shown As String = F.edtFile.Text
+        F.btnDelete.PerformClick()
+        Pump()
+        Assert.NotEqual(Shown, F.edtFile.Text)
+        Quit(F)
+        Assert.Equal({"a", "b"}.Except({Shown}).Select(Function(N) N & ".jpg").Concat({"a", "b"}.Except({Shown}).Select(Function(N) N & ".xmp")).OrderBy(Function(N) N),
+                     Directory.GetFiles(Folder).Select(Function(N) Path.GetFileName(N)).OrderBy(Function(N) N))
+        Dim Trash As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), ".local", "share", "Trash", "files")
+        Assert.True(File.Exists(Path.Combine(Trash, Shown & ".xmp")))
+    End Sub
+
+    <Fact>
+    Public Sub V9_MoveTakesTheCorrespondingFilesAlongAndCtrlCopies()
+        Dim Folder As String = PhotoFolder("a.jpg", "b.jpg")
+        File.WriteAllText(Path.Combine(Folder, "a.xmp"), "a")
+        File.WriteAllText(Path.Combine(Folder, "b.xmp"), "b")
+        Settings.kRenameCorrespondingFiles = True
+        Settings.UseSubfolder = True
+        Settings.SubFolder = "chosen"
+        Dim F As frmMain = OpenViewer(Folder)
+        Dim Moved As String = F.edtFile.Text
+        F.btnMove.PerformClick()
+        Pump()
+        Dim Copied As String = F.edtFile.Text
+        SetField(F, "_CtrlKeyDown", True)
+        F.btnMove.PerformClick()
+        Pump()
+        Quit(F)
+        Dim Chosen As String = Path.Combine(Folder, "chosen")
+        Assert.True(File.Exists(Path.Combine(Chosen, Moved & ".jpg")) And File.Exists(Path.Combine(Chosen, Moved & ".xmp")))
+        Assert.False(File.Exists(Path.Combine(Folder, Moved & ".jpg")) Or File.Exists(Path.Combine(Folder, Moved & ".xmp")))
+        Assert.True(File.Exists(Path.Combine(Chosen, Copied & ".jpg")) And File.Exists(Path.Combine(Folder, Copied & ".jpg")))
+    End Sub
+
+    <Fact>
+    Public Sub V12_AnEnteredLocationIsPastedIntoThePhotoAndACopiedOneWithItsDate()
+        Dim Folder As String = PhotoFolder("a.jpg", "b.jpg")
+        Dim F As frmMain = OpenViewer(Folder)
+        Dim First As String = Path.Combine(Folder, F.edtFile.Text & ".jpg")
+        AnswerWith(Sub(D)
+                       Dim L As AskLocationForm = CType(D, AskLocationForm)
+                       Type(L.edtLat, "S33.8568")
+                       Type(L.edtLon, "E151.2153")
+                       L.OK_Button.PerformClick()
+                   End Sub)
+        F.puEnterLocation.PerformClick()
+        Pump()
+        Assert.Equal("-33.856800, 151.215300", F.lblGPS.Text)
+        F.mtbExpDate.Text = "2017:03:04 05:06:07"
+        CallHandler(F, "mtbExpDate_Leave")
+        F.puCopyLocation.PerformClick()
+        F.btnNext.PerformClick()
+        Pump()
+        Dim Second As String = Path.Combine(Folder, F.edtFile.Text & ".jpg")
+        Answer(DialogResult.Yes)
+        F.puPasteLocation.PerformClick()
+        Pump()
+        Quit(F)
+        For Each Photo As String In {First, Second}
+            Dim EW As New ExifWorks(Photo)
+            Assert.Equal({"-33.856800", "151.215300", "2017:03:04 05:06:07"},
+                         {EW.GetGpsCoord(True, ExifWorks.enGpsFormat.GoogleFormat), EW.GetGpsCoord(False, ExifWorks.enGpsFormat.GoogleFormat), EW.DateTimeOrgStr})
             EW.Dispose()
         Next
     End Sub

@@ -1,0 +1,86 @@
+Imports System.Drawing.Imaging
+Imports EditPhotoInfo
+
+''' <summary>The jobs on a web album: index.html, slides/ with the photos, slidePage.js.</summary>
+<Collection("UI")>
+Public Class AlbumTests
+    Inherits UiTest
+
+    ''' <summary>A site folder holding an album with the given photos as slides.</summary>
+    Private Shared Function Album(ByVal Photos As String, ParamArray Names() As String) As String
+        Dim Site As String = PhotoFolder()
+        Dim AlbumDir As String = Path.Combine(Site, "trip")
+        Directory.CreateDirectory(Path.Combine(AlbumDir, "slides"))
+        For Each Name As String In Names
+            File.Copy(Path.Combine(Photos, Name), Path.Combine(AlbumDir, "slides", Name))
+        Next
+        File.WriteAllText(Path.Combine(AlbumDir, "index.html"), "<html><head>" & vbLf & "<link href=""res/common.css"" rel=""stylesheet"">" & vbLf & "</head><body></body></html>")
+        File.WriteAllText(Path.Combine(AlbumDir, "slidePage.js"), "var srcImg = [" & vbLf &
+            String.Join(vbLf, Names.Select(Function(N) "'slides/" & N & "',")) & vbLf & "];" & vbLf)
+        Settings.SiteMap = Site
+        Settings.SiteURL = "http://www.photosite.example"
+        Return AlbumDir
+    End Function
+
+    <Fact>
+    Public Sub M7_MapKmlHoldsAWaypointPerPhotoWithGpsAndTheMapPageIsWritten()
+        Dim Photos As String = PhotoFolder("a.jpg", "b.jpg")
+        Dim AlbumDir As String = Album(Photos, "a.jpg", "b.jpg")
+        Dim F As frmMain = Start(Photos)
+        F.chkUseServer.Checked = True
+        F.chkMakeGoogleMapPage.Checked = True
+        AnswerWith(Sub(D) ChooseFile(D, Path.Combine(AlbumDir, "slides", "a.jpg")))
+        F.btnMakeFiles.PerformClick()
+        Pump()
+        Quit(F)
+        Dim Kml As String = File.ReadAllText(Path.Combine(AlbumDir, "map.kml"))
+        Assert.Equal(2, Kml.Split({"<Placemark>"}, StringSplitOptions.None).Length - 1)
+        Assert.Contains("<coordinates>-4.250000,52.500000</coordinates>", Kml)
+        Assert.Contains("http://www.photosite.example/trip/slides/a.jpg", Kml)
+        Assert.Contains("http://www.photosite.example/trip/index.html?M0", Kml)
+        Assert.EndsWith("</kml>", Kml.Trim)
+        Dim Page As String = File.ReadAllText(Path.Combine(AlbumDir, "GoogleMap.html"))
+        Assert.Contains("url: 'http://www.photosite.example/trip/map.kml'", Page)
+        Assert.Contains("MapTypeId.ROADMAP", Page)
+        Assert.DoesNotContain("@", Page)
+    End Sub
+
+    <Fact>
+    Public Sub V14_ThePanoramaPageIsWrittenFromTheTemplateAndTheSlideScriptGetsItsEntry()
+        Dim Photos As String = PhotoFolder("a.jpg")
+        Using Wide As New Bitmap(300, 100)
+            Wide.Save(Path.Combine(Photos, "pan.jpg"), ImageFormat.Jpeg)
+        End Using
+        Dim AlbumDir As String = Album(Photos, "a.jpg", "pan.jpg")
+        Dim F As frmMain = Start(Photos)
+        F.btnViewer.PerformClick()
+        Pump()
+        If F.edtFile.Text <> "pan" Then F.btnNext.PerformClick()
+        Pump()
+        Assert.True(F.puWebpage.Enabled)
+        AnswerWith(Sub(D) ChooseFile(D, Path.Combine(AlbumDir, "slides", "pan.jpg")))
+        AnswerWith(Sub(D)
+                       Dim P As MakePanoramaForm = CType(D, MakePanoramaForm)
+                       P.chkNoPanWebPage.Checked = False
+                       P.chkShowInBrowser.Checked = False
+                       Type(P.edtHeight, "150")
+                       P.OK_Button.PerformClick()
+                   End Sub)
+        F.puWebpage.PerformClick()
+        Pump()
+        Quit(F)
+        Dim Page As String = File.ReadAllText(Path.Combine(AlbumDir, "slides", "panp.html"))
+        Assert.Contains("<img id=""panimg"" src=""pan.jpg"" width=""450"" height=""150""", Page)
+        Assert.Contains("href=""../res/common.css""", Page)
+        Assert.Contains("var closePage = '../index.html?-1'", Page)
+        Assert.Contains("javascript:closeSlide()", Page)
+        Assert.Contains("href=""../index.html?0"" title=""Previous"">Previous</a>", Page)
+        Assert.DoesNotContain("[", Page.Replace("[W], [H]", ""))
+        Assert.True(File.Exists(Path.Combine(AlbumDir, "slides", "panoramascripts.js")))
+        Using Shrunken As New Bitmap(Path.Combine(AlbumDir, "slides", "pan.jpg"))
+            Assert.Equal(150, Shrunken.Height)
+        End Using
+        Assert.Contains("var panFiles = [" & vbLf & "''," & vbLf & "'slides/panp.html'," & vbLf & "];", File.ReadAllText(Path.Combine(AlbumDir, "slidePage.js")).Replace(vbCr, ""))
+    End Sub
+
+End Class
