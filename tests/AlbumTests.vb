@@ -83,4 +83,39 @@ Public Class AlbumTests
         Assert.Contains("var panFiles = [" & vbLf & "''," & vbLf & "'slides/panp.html'," & vbLf & "];", File.ReadAllText(Path.Combine(AlbumDir, "slidePage.js")).Replace(vbCr, ""))
     End Sub
 
+    <Fact>
+    Public Sub M8_TheGoogleMapsLinkInTheAlbumIndexIsReplacedByTheMapPage()
+        Dim Photos As String = PhotoFolder("a.jpg")
+        Dim AlbumDir As String = Album(Photos, "a.jpg")
+        Dim Index As String = Path.Combine(AlbumDir, "index.html")
+        File.WriteAllText(Index, "<html><body><a href=""javascript:window.open('http://maps.google.com/maps?q=trip')"">Map</a></body></html>")
+        File.WriteAllText(Path.Combine(AlbumDir, "map.kml"), "<kml/>")
+        Dim F As frmMain = Start(Photos)
+        AnswerWith(Sub(D) ChooseFile(D, Index))
+        F.btnLink.PerformClick()
+        Pump()
+        Quit(F)
+        Assert.Contains("window.open('GoogleMap.html')", File.ReadAllText(Index))
+        Assert.Contains("url: 'http://www.photosite.example/trip/map.kml'", File.ReadAllText(Path.Combine(AlbumDir, "GoogleMap.html")))
+    End Sub
+
+    <Fact>
+    Public Sub M9_TheAlbumSlidesGetThePhotosGpsPositionAndDate()
+        Dim Photos As String = PhotoFolder("a.jpg")
+        Dim AlbumDir As String = Album(Photos)
+        Dim Slide As String = Path.Combine(AlbumDir, "slides", "a.jpg")
+        Using Small As New Bitmap(32, 24)
+            Small.Save(Slide, ImageFormat.Jpeg)
+        End Using
+        Dim F As frmMain = Start(Photos)
+        AnswerWith(Sub(D) ChooseFile(D, Slide))
+        F.btnAddExifData.PerformClick()
+        Pump()
+        Quit(F)
+        Dim EW As New ExifWorks(Slide)
+        Assert.Equal({"52.500000", "-4.250000", "2015:07:04 13:45:10"},
+                     {EW.GetGpsCoord(True, ExifWorks.enGpsFormat.GoogleFormat), EW.GetGpsCoord(False, ExifWorks.enGpsFormat.GoogleFormat), EW.DateTimeOrgStr})
+        EW.Dispose()
+    End Sub
+
 End Class
