@@ -52,9 +52,11 @@ Module Ui
     ''' <summary>
     ''' Answers a file dialog with the chosen file, as its Open button does. Mono's dialog is a form
     ''' whose field owner holds the FileDialog. Its Open button is not pressed: closing its file list
-    ''' was seen to hang (a lock in MWFFileView's thumbnail thread).
+    ''' was seen to hang (a lock in MWFFileView's thumbnail thread). The dialog is given time to
+    ''' make its thumbnails first: that thread was seen to crash when its dialog closed before.
     ''' </summary>
     Sub ChooseFile(ByVal Dialog As Form, ByVal FileSpec As String)
+        Pump(40)
         Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
         Dim Owner As FileDialog = CType(Dialog.GetType.GetField("owner", Flags).GetValue(Dialog), FileDialog)
         Owner.FileName = FileSpec
