@@ -35,7 +35,7 @@ Public Class StartTests
     <Fact>
     Public Sub S2_APhotoPathAsArgumentOpensTheViewerAndASecondStartHandsItOn()
         Dim Folder As String = PhotoFolder("a.jpg", "b.jpg", "notes.txt")
-        Quit(Start(Folder))
+        ' The very first start, with no log file of an earlier one.
         Dim Arg As New ReadOnlyCollection(Of String)({Path.Combine(Folder, "b.jpg")})
         StartEvent("MyApplication_Startup", New ApplicationServices.StartupEventArgs(Arg))
         Dim F As frmMain = Start()

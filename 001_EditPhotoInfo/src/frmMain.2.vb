@@ -196,8 +196,8 @@ Partial Public Class frmMain
       My.Settings.WorkingDir = _WorkingDir
 
       ' LastLogFile still holds the path saved in an earlier session, because OpenLogFile, which
-      ' updates it, runs further down.
-      If My.Settings.CmdLineArg.Length > 0 Then
+      ' updates it, runs further down. On the very first start it is still empty.
+      If My.Settings.CmdLineArg.Length > 0 And My.Settings.LastLogFile.Length > 0 Then
          'Make sure the jpegs can be found.
          System.Environment.CurrentDirectory = System.IO.Path.GetDirectoryName(My.Settings.LastLogFile)
       End If
