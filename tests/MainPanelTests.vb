@@ -107,4 +107,18 @@ Public Class MainPanelTests
         EW.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub M5_PhotosAreTurnedByTheirOrientationWhichIsReset()
+        Dim Folder As String = PhotoFolder("a.jpg")
+        Dim F As frmMain = Start(Folder)
+        F.btnCheckOrientations.PerformClick()
+        Pump()
+        Quit(F)
+        Dim EW As ExifWorks = Exif(Path.Combine(Folder, "a.jpg"))
+        Assert.Equal({48, 64}, {EW.Width, EW.Height})
+        Assert.Equal(ExifWorks.Orientations.TopLeft, EW.Orientation)
+        Assert.Equal("Beach  at noon", EW.Description)
+        EW.Dispose()
+    End Sub
+
 End Class

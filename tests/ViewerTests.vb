@@ -123,4 +123,17 @@ Public Class ViewerTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub V7_TurnRightTurnsThePhotoAndKeepsItsExifData()
+        Dim Folder As String = PhotoFolder("a.jpg")
+        Dim F As frmMain = OpenViewer(Folder)
+        F.btnRotateR.PerformClick()
+        Pump()
+        Quit(F)
+        Dim EW As New ExifWorks(Path.Combine(Folder, "a.jpg"))
+        Assert.Equal({48, 64}, {EW.Width, EW.Height})
+        Assert.Equal("Beach  at noon", EW.Description)
+        EW.Dispose()
+    End Sub
+
 End Class

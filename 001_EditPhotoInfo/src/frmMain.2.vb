@@ -164,7 +164,7 @@ Partial Public Class frmMain
    Private Sub frmMain_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
       Dim MyDocumentsFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
       ' Lossless rotation writes its intermediate output to this fixed file in My Documents.
-      TempFile = MyDocumentsFolder & "\" & "Tempfile.tmp"
+      TempFile = Path.Combine(MyDocumentsFolder, "Tempfile.tmp")
       If My.Settings.FormIsMaximized Then
          Me.WindowState = FormWindowState.Maximized
       Else
@@ -350,8 +350,14 @@ Partial Public Class frmMain
       EncoderParameter = New System.Drawing.Imaging.EncoderParameter(Encoder, Fix(AngleCode))
       EncoderParameters.Param(0) = EncoderParameter
       ' The rotated JPEG goes to the temporary file first, because the Bitmap still holds the
-      ' source file open and cannot save over it.
-      bm.Save(TempFile, ImageCodecInfo, EncoderParameters)
+      ' source file open and cannot save over it. Mono's System.Drawing ignores the Transformation
+      ' parameter and drops the EXIF data on saving, so there jpegtran turns the file, keeping them.
+      If Environment.OSVersion.Platform = PlatformID.Unix Then
+         Dim Angle As String = If(AngleCode = EncoderValue.TransformRotate90, "90", If(AngleCode = EncoderValue.TransformRotate180, "180", "270"))
+         Process.Start("jpegtran", String.Format("-copy all -rotate {0} -outfile ""{1}"" ""{2}""", Angle, TempFile, FileSpec)).WaitForExit()
+      Else
+         bm.Save(TempFile, ImageCodecInfo, EncoderParameters)
+      End If
       ' The bitmap must be disposed here, before CopyFile, or the source file would still be
       ' locked and the overwrite would fail.
       bm.Dispose()
