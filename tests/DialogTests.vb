@@ -133,4 +133,14 @@ Public Class DialogTests
         Quit(F)
     End Sub
 
+    <Fact>
+    Public Sub M11_TheInfoBoxShowsTitleVersionAndCopyright()
+        Dim F As frmMain = Start(PhotoFolder("a.jpg"))
+        Answer(DialogResult.OK)
+        F.btnInfo.PerformClick()
+        Pump()
+        Quit(F)
+        Assert.Contains("EditPhotoInfo" & vbCrLf & "Version 1.0.0.0" & vbCrLf & "Copyright ©", Seen.Last)
+    End Sub
+
 End Class

@@ -121,4 +121,17 @@ Public Class MainPanelTests
         EW.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub M4_FileExtensionsAreMadeLowerCase()
+        Dim Folder As String = PhotoFolder("A.JPG", "b.jpg")
+        ' Mono matches a file mask with case, so *.jpg would not find A.JPG here.
+        Settings.FileMask = "*.*"
+        Dim F As frmMain = Start(Folder)
+        F.rbLowerCaseFileExt.Checked = True
+        F.btnCheckExt.PerformClick()
+        Pump()
+        Quit(F)
+        Assert.Equal({"A.jpg", "b.jpg"}, Directory.GetFiles(Folder).Select(Function(N) Path.GetFileName(N)).OrderBy(Function(N) N))
+    End Sub
+
 End Class

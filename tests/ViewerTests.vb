@@ -136,4 +136,25 @@ Public Class ViewerTests
         EW.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub V3_V13_RenamingByItsNameAndLoggingAllExifData()
+        Dim Folder As String = PhotoFolder("a.jpg", "b.jpg")
+        Dim F As frmMain = OpenViewer(Folder)
+        Dim Shown As String = F.edtFile.Text
+        Dim Other As String = If(Shown = "a", "b", "a")
+        ' An existing name is refused; No puts the old name back and goes on to the other photo.
+        F.edtFile.Text = Other
+        Answer(DialogResult.No)
+        F.btnNext.PerformClick()
+        Pump()
+        Assert.Contains("exists already", Seen.Last)
+        F.edtFile.Text = "harbour"
+        CallHandler(F, "edtFile_Leave")
+        Assert.True(File.Exists(Path.Combine(Folder, "harbour.jpg")))
+        F.puLogExifData.PerformClick()
+        Assert.Contains("DateTimeOriginal: 2015:07:04 13:45:10", F.txtMemo.Text)
+        Quit(F)
+        Assert.Equal({"harbour.jpg", Shown & ".jpg"}.OrderBy(Function(N) N), Directory.GetFiles(Folder).Select(Function(N) Path.GetFileName(N)).OrderBy(Function(N) N))
+    End Sub
+
 End Class
