@@ -438,8 +438,8 @@ Public Class ExifWorks
                     Dim Base As Integer = Pos + 10
                     Dim Intel As Boolean = _Data(Base) = &H49
                     ReadIfd(Base, Intel, ReadInt(Base + 4, 4, Intel), IfdMain)
-                Catch ex As IndexOutOfRangeException
-                    ' A damaged segment keeps the tags read so far.
+                Catch ex As Exception
+                    ' A damaged segment (an offset or count out of range) keeps the tags read so far.
                 End Try
                 Exit Sub
             End If
