@@ -84,6 +84,37 @@ Public Class AlbumTests
     End Sub
 
     <Fact>
+    Public Sub V14_OnlyTheShrunkenPictureIsMadeAndShownAndTheSlideSizesUpdated()
+        Dim Photos As String = PhotoFolder()
+        Using Wide As New Bitmap(300, 100)
+            Wide.Save(Path.Combine(Photos, "pan.jpg"), ImageFormat.Jpeg)
+        End Using
+        Dim AlbumDir As String = Album(Photos, "pan.jpg")
+        Dim Script As String = Path.Combine(AlbumDir, "slidePage.js")
+        File.AppendAllText(Script, "var wImg = [" & vbLf & "300," & vbLf & "];" & vbLf & "var hImg = [" & vbLf & "100," & vbLf & "];" & vbLf)
+        Settings.PanShowInBrowser = True
+        Dim F As frmMain = Start(Photos)
+        F.btnViewer.PerformClick()
+        Pump()
+        AnswerWith(Sub(D) ChooseFile(D, Path.Combine(AlbumDir, "slides", "pan.jpg")))
+        AnswerWith(Sub(D)
+                       Dim P As MakePanoramaForm = CType(D, MakePanoramaForm)
+                       Type(P.edtHeight, "150")
+                       P.OK_Button.PerformClick()
+                   End Sub)
+        AnswerWith(Sub(D) D.Close())
+        F.puWebpage.PerformClick()
+        Pump()
+        Quit(F)
+        Dim Shrunken As String = Path.Combine(AlbumDir, "slides", "pan.jpg")
+        Assert.Equal(Shrunken, Seen.Last.Split(":"c)(0))
+        Using Picture As New Bitmap(Shrunken)
+            Assert.Equal(New Size(450, 150), Picture.Size)
+        End Using
+        Assert.Contains("var wImg = [" & vbLf & "450," & vbLf & "];" & vbLf & "var hImg = [" & vbLf & "150," & vbLf & "];", File.ReadAllText(Script).Replace(vbCr, ""))
+    End Sub
+
+    <Fact>
     Public Sub M8_TheGoogleMapsLinkInTheAlbumIndexIsReplacedByTheMapPage()
         Dim Photos As String = PhotoFolder("a.jpg")
         Dim AlbumDir As String = Album(Photos, "a.jpg")
