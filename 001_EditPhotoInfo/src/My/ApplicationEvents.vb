@@ -18,5 +18,14 @@ Namespace My
             If e.CommandLine.Count > 0 Then My.Settings.CmdLineArg = e.CommandLine(0)
         End Sub
 
+        ''' <summary>
+        ''' An error in a handler is shown and the program goes on, as Windows Forms does by default;
+        ''' Mono's Visual Basic runtime would close the program (a help page or map it cannot open).
+        ''' </summary>
+        Private Sub MyApplication_UnhandledException(ByVal sender As Object, ByVal e As ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException
+            MsgBox(e.Exception.Message, MsgBoxStyle.Exclamation)
+            e.ExitApplication = False
+        End Sub
+
     End Class
 End Namespace
