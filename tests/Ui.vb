@@ -117,10 +117,6 @@ Module Ui
         Method.Invoke(Target, Arguments)
     End Sub
 
-    Function Field(ByVal Target As Object, ByVal Name As String) As Object
-        Return Target.GetType.GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Target)
-    End Function
-
     Sub SetField(ByVal Target As Object, ByVal Name As String, ByVal Value As Object)
         Target.GetType.GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Target, Value)
     End Sub
