@@ -27,6 +27,17 @@ Public Class StartTests
         Assert.Equal(Notices, Seen.Count)
     End Sub
 
+    <Fact>
+    Public Sub S1_AFolderWithoutPhotosStillLetsTheProgramClose()
+        Dim Folder As String = PhotoFolder()
+        Settings.LastVersionNr = ""
+        Assert.True(Start(Folder, DialogResult.Cancel).IsDisposed)
+        Dim Shown As Integer = Seen.Count
+        ' Only the notice is seen; closing validates the hidden viewer's date box too.
+        Quit(Start(Folder))
+        Assert.Equal(Shown + 1, Seen.Count)
+    End Sub
+
     ''' <summary>Raises My.MyApplication's start events as a start with these arguments does.</summary>
     Private Shared Sub StartEvent(ByVal Handler As String, ByVal Args As EventArgs)
         CallHandler(EditPhotoInfo.My.MyProject.Application, Handler, Args)
@@ -53,6 +64,16 @@ Public Class StartTests
         CallHandler(F, "OnActivated")
         Assert.Contains("is not a .jpg file", Seen.Last)
         Quit(F)
+    End Sub
+
+    <Fact>
+    Public Sub S3_SettingsASessionNeverAssignedComeBackWithTheirDefaults()
+        Quit(Start(PhotoFolder("a.jpg")))
+        StartEvent("MyApplication_Shutdown", EventArgs.Empty)
+        Settings.Save()
+        Settings.Reload()
+        Assert.Equal({"300", "h", "Klik hier voor de grotere foto", "http://www.photosite.example"},
+                     {Settings.WpImgWidthStr, CStr(Settings.mapType), Settings.LinkText, Settings.SiteURL})
     End Sub
 
     <Fact>

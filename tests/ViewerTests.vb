@@ -69,6 +69,20 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
+    Public Sub V8_CtrlDeleteOnTheLastPhotoClosesWithoutAnError()
+        Dim Folder As String = PhotoFolder("a.jpg")
+        Dim F As frmMain = OpenViewer(Folder)
+        Dim Shown As Integer = Seen.Count
+        ' The "no more files" message; Ctrl, still read as held, then closes the program.
+        Answer(DialogResult.OK)
+        CallHandler(F, "frmMain_KeyDown", New KeyEventArgs(Keys.Control Or Keys.Delete))
+        Pump()
+        Assert.Equal(Shown + 1, Seen.Count)
+        Assert.Empty(Directory.GetFiles(Folder))
+        Assert.True(F.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub V9_MoveTakesTheCorrespondingFilesAlongAndCtrlCopies()
         Dim Folder As String = PhotoFolder("a.jpg", "b.jpg")
         File.WriteAllText(Path.Combine(Folder, "a.xmp"), "a")

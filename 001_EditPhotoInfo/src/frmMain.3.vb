@@ -473,9 +473,9 @@ Partial Public Class frmMain
         Dim cursorEnd As Integer
 
         'Validate date
-        If String.Compare(mtbExpDate.Text, _LastDateTimeText, False) <> 0 And
-           My.Computer.FileSystem.FileExists(_Files(_Index)) AndAlso
-            Not (mtbExpDate.Text = "    :  :     :  :" And _LastDateTimeText.Length = 0) Then
+        If String.Compare(mtbExpDate.Text, _LastDateTimeText, False) <> 0 AndAlso
+            Not (mtbExpDate.Text = "    :  :     :  :" And _LastDateTimeText.Length = 0) AndAlso
+           My.Computer.FileSystem.FileExists(_Files(_Index)) Then
 
             'Validate input text
             ReturnValue = ExifWorks.ValidDateTimeString(mtbExpDate.Text, cursorStart, cursorEnd)

@@ -27,5 +27,17 @@ Namespace My
             e.ExitApplication = False
         End Sub
 
+        ''' <summary>
+        ''' For Mono: its settings provider saves a setting still at its default value as an empty
+        ''' value. Each such value is read (Mono marks a default only when it is read) and given
+        ''' again before SaveMySettingsOnExit saves them.
+        ''' </summary>
+        Private Sub MyApplication_Shutdown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shutdown
+            For Each V As Configuration.SettingsPropertyValue In My.Settings.PropertyValues
+                Dim Value As Object = V.PropertyValue
+                If V.UsingDefaultValue Then V.PropertyValue = Value
+            Next
+        End Sub
+
     End Class
 End Namespace
