@@ -46,6 +46,27 @@ Public Class AlbumTests
     End Sub
 
     <Fact>
+    Public Sub M7_WithoutTheServerAPhotoWithoutSlidePageLinksToItsOwnFileInItsOwnCase()
+        Dim Photos As String = PhotoFolder("IMG_A.jpg")
+        Dim AlbumDir As String = Album(Photos, "IMG_A.jpg")
+        ' Without the one-page slide script, each photo links to its own slide page.
+        File.Delete(Path.Combine(AlbumDir, "slidePage.js"))
+        Dim F As frmMain = Start(Photos)
+        F.chkUseServer.Checked = False
+        F.chkMakeGoogleMapPage.Checked = False
+        Assert.False(F.btnShowWPs.Enabled)
+        AnswerWith(Sub(D) ChooseFile(D, Path.Combine(AlbumDir, "slides", "IMG_A.jpg")))
+        F.btnMakeFiles.PerformClick()
+        Pump()
+        Assert.True(F.btnShowWPs.Enabled)
+        Quit(F)
+        Dim Local As String = "file:///" & Path.Combine(AlbumDir, "slides", "IMG_A.jpg")
+        Dim Kml As String = File.ReadAllText(Path.Combine(AlbumDir, "map.kml"))
+        Assert.Contains("<a href='" & Local & "'>", Kml)
+        Assert.Contains("<img src='" & Local & "'", Kml)
+    End Sub
+
+    <Fact>
     Public Sub V14_ThePanoramaPageIsWrittenFromTheTemplateAndTheSlideScriptGetsItsEntry()
         Dim Photos As String = PhotoFolder("a.jpg")
         Using Wide As New Bitmap(300, 100)

@@ -45,6 +45,9 @@ Public Class ExifWorksTests
         Assert.True(EW.SetGpsCoord(False, -151.2153))
         Assert.Equal("-33.856800", EW.GetGpsCoord(True, ExifWorks.enGpsFormat.GoogleFormat))
         Assert.Equal("-151.215300", EW.GetGpsCoord(False, ExifWorks.enGpsFormat.DecDegrees))
+        ' Degrees, minutes and seconds come from one rounding: 22.95 is 22° 57' 0", not 22° 56' 60".
+        Assert.True(EW.SetGpsCoord(True, 22.95))
+        Assert.Contains("GPSLatitude: 22/1 57/1 0/10000", EW.ToString)
         Assert.False(EW.SetGpsCoord(True, 90.5))
         Assert.False(EW.SetGpsCoord(False, -180.01))
         EW.Dispose()

@@ -87,24 +87,30 @@ Public Class MainPanelTests
     End Sub
 
     <Fact>
-    Public Sub M6_GpxTrackGivesThePhotoTheInterpolatedPosition()
-        Dim Folder As String = PhotoFolder("a.jpg")
+    Public Sub M6_GpxTrackGivesThePhotosTheInterpolatedPosition()
+        Dim Folder As String = PhotoFolder("a.jpg", "b.jpg")
+        Dim EW As ExifWorks = Exif(Path.Combine(Folder, "b.jpg"))
+        EW.DateTimeOrgStr = "2015:07:04 13:44:10"
+        EW.ExifDataSaved(Path.Combine(Folder, "b.tmp"))
+        EW.Dispose()
+        File.Copy(Path.Combine(Folder, "b.tmp"), Path.Combine(Folder, "b.jpg"), True)
         Dim Gpx As String = Path.Combine(Folder, "track.gpx")
         File.WriteAllText(Gpx, "<?xml version=""1.0""?><gpx><trk><trkseg>" &
-            "<trkpt lat=""52.0"" lon=""4.0""><time>2015-07-04T13:44:50</time></trkpt>" &
-            "<trkpt lat=""52.2"" lon=""4.2""><time>2015-07-04T13:45:10</time></trkpt>" &
+            "<trkpt lat=""52.0"" lon=""4.0""><time>2015-07-04T13:44:00</time></trkpt>" &
+            "<trkpt lat=""52.09"" lon=""4.09""><time>2015-07-04T13:45:30</time></trkpt>" &
             "</trkseg></trk></gpx>")
         Dim F As frmMain = Start(Folder)
-        ' The photo's clock ran 10 s ahead of the GPS.
+        ' The photos' clock ran 10 s ahead of the GPS: a lies 60 s into the 90 s gap, b on its first point.
         F.edtGpsOffset.Text = "10"
         AnswerWith(Sub(Dialog) ChooseFile(Dialog, Gpx))
         F.btnAddLocations.PerformClick()
         Pump()
         Quit(F)
-        Dim EW As ExifWorks = Exif(Path.Combine(Folder, "a.jpg"))
-        Assert.Equal("52.100000", EW.GetGpsCoord(True, ExifWorks.enGpsFormat.GoogleFormat))
-        Assert.Equal("4.100000", EW.GetGpsCoord(False, ExifWorks.enGpsFormat.GoogleFormat))
-        EW.Dispose()
+        For Each Photo As String() In {New String() {"a.jpg", "52.060000", "4.060000"}, New String() {"b.jpg", "52.000000", "4.000000"}}
+            EW = Exif(Path.Combine(Folder, Photo(0)))
+            Assert.Equal({Photo(1), Photo(2)}, {EW.GetGpsCoord(True, ExifWorks.enGpsFormat.GoogleFormat), EW.GetGpsCoord(False, ExifWorks.enGpsFormat.GoogleFormat)})
+            EW.Dispose()
+        Next
     End Sub
 
     <Fact>

@@ -110,6 +110,8 @@ Public Class ViewerTests
         Dim Folder As String = PhotoFolder("a.jpg", "b.jpg")
         Dim F As frmMain = OpenViewer(Folder)
         Dim First As String = Path.Combine(Folder, F.edtFile.Text & ".jpg")
+        ' Nothing copied yet, nothing to paste.
+        Assert.False(F.puPasteLocation.Enabled)
         AnswerWith(Sub(D)
                        Dim L As AskLocationForm = CType(D, AskLocationForm)
                        Type(L.edtLat, "S33.8568")

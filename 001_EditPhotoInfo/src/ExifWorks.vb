@@ -187,10 +187,11 @@ Public Class ExifWorks
         Else
             SetString(IfdGps, RefTag, If(Value < 0, "W", "E"))
         End If
-        Dim Abs As Double = Math.Abs(Value)
-        Dim Deg As Integer = CInt(Math.Floor(Abs))
-        Dim Min As Integer = CInt(Math.Floor((Abs - Deg) * 60))
-        Dim Sec As Long = CLng(Math.Round(((Abs - Deg) * 60 - Min) * 60 * 10000))
+        ' Rounded once to whole 1/10000 seconds, so that the seconds never come out as 60.
+        Dim Total As Long = CLng(Math.Round(Math.Abs(Value) * 3600 * 10000))
+        Dim Deg As Long = Total \ 36000000
+        Dim Min As Long = (Total \ 600000) Mod 60
+        Dim Sec As Long = Total Mod 600000
         Dim Bytes As New List(Of Byte)
         For Each Part As Long() In {New Long() {Deg, 1}, New Long() {Min, 1}, New Long() {Sec, 10000}}
             Bytes.AddRange(BitConverter.GetBytes(CUInt(Part(0))))

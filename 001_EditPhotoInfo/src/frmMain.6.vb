@@ -695,25 +695,25 @@ Partial Public Class frmMain
             While ExpDateTime > _TrackPoints(i).Time
                 i += 1
             End While
+            ' A photo at the time of the first point lies in the gap that this point begins.
+            If i = 0 Then i = 1
             ExpTime2 = _TrackPoints(i).Time
             TimeDiff = _TrackPoints(i).Time.Subtract(_TrackPoints(i - 1).Time)
-            ' TimeSpan.Seconds is only the seconds component of the gap (0 to 59), not the total
-            ' number of seconds.
-            If TimeDiff.Seconds = 0 Then
+            If TimeDiff.TotalSeconds = 0 Then
                 ' Points with the same time stamp are skipped, so the position falls back to the
                 ' last of them unless a later point has a different time.
-                While TimeDiff.Seconds = 0 And i < _NrTrackPoints - 1
+                While TimeDiff.TotalSeconds = 0 And i < _NrTrackPoints - 1
                     i += 1
                     TimeDiff = _TrackPoints(i).Time.Subtract(_TrackPoints(i - 1).Time)
                 End While
                 Lat = _TrackPoints(i - 1).Lat
                 Lon = _TrackPoints(i - 1).Lon
             End If
-            If Not TimeDiff.Seconds = 0 Then
+            If Not TimeDiff.TotalSeconds = 0 Then
                 ' Linear interpolation between the two surrounding points. Example: points at
                 ' 10:00:00 with lat 52.0 and 10:00:10 with lat 52.1, photo at 10:00:04, fraction 4
                 ' / 10 = 0.4, so lat = 52.04.
-                TimeDiffSec = ExpDateTime.Subtract(_TrackPoints(i - 1).Time).Seconds / TimeDiff.Seconds
+                TimeDiffSec = ExpDateTime.Subtract(_TrackPoints(i - 1).Time).TotalSeconds / TimeDiff.TotalSeconds
                 Lat = _TrackPoints(i - 1).Lat + TimeDiffSec * (_TrackPoints(i).Lat - _TrackPoints(i - 1).Lat)
                 Lon = _TrackPoints(i - 1).Lon + TimeDiffSec * (_TrackPoints(i).Lon - _TrackPoints(i - 1).Lon)
             End If

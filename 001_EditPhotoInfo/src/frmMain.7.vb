@@ -464,9 +464,9 @@ Partial Public Class frmMain
                                 SlideURL = IO.Path.ChangeExtension(SlideURL, "htm")
                                 If Not My.Computer.FileSystem.FileExists(SlideURL) Then
                                     ' With no .html or .htm slide page, the link points to the
-                                    ' image's own URL. ResDir is cleared, so the any-skin map
-                                    ' template is used.
-                                    SlideURL = ConvPathToURL(HtmlPath)
+                                    ' image's own URL (its path without the server). ResDir is
+                                    ' cleared, so the any-skin map template is used.
+                                    SlideURL = If(chkUseServer.Checked, ConvPathToURL(HtmlPath), HtmlPath)
                                     ResDir = ""
                                 Else
                                     SlideURL = IO.Path.ChangeExtension(PictPath, "htm")
@@ -477,8 +477,6 @@ Partial Public Class frmMain
                         End If
                         If Not chkUseServer.Checked Then
                             PictPath = ConvPathToLocalURL(PictPath)
-                            ' Only the local image URL is lower-cased. The slide URL is not.
-                            PictPath = PictPath.ToLower
                             SlideURL = ConvPathToLocalURL(SlideURL)
                         End If
                         ' The waypoint name is the file's index in _Files, not the file name.
