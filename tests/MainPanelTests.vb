@@ -34,6 +34,38 @@ Public Class MainPanelTests
     End Sub
 
     <Fact>
+    Public Sub M2_PhotosGoToTheSubfolderOrTheChosenFolderButNeverThePhotoFolder()
+        Dim Folder As String = PhotoFolder("a.jpg", "b.jpg")
+        Dim Chosen As String = PhotoFolder()
+        Dim F As frmMain = Start(Folder)
+        F.edtSubFolder.Text = "keep"
+        F.btnViewer.PerformClick()
+        Pump()
+        Dim Kept As String = F.edtFile.Text & ".jpg"
+        F.btnMove.PerformClick()
+        F.btnCloseViewer.PerformClick()
+        Assert.True(File.Exists(Path.Combine(Folder, "keep", Kept)))
+        ' The photo folder itself is refused; another folder is taken.
+        AnswerWith(Sub(D) ChooseFolder(D, Folder))
+        Answer(DialogResult.OK)
+        F.btnDstFolder.PerformClick()
+        Pump()
+        Assert.Contains("may not be the photo folder", Seen.Last)
+        AnswerWith(Sub(D) ChooseFolder(D, Chosen))
+        F.btnDstFolder.PerformClick()
+        Pump()
+        Assert.Equal(Chosen, F.lblDstFolder.Text)
+        F.rbIndependentFolder.Checked = True
+        F.btnViewer.PerformClick()
+        Pump()
+        Dim Moved As String = F.edtFile.Text & ".jpg"
+        F.btnMove.PerformClick()
+        Pump()
+        Quit(F)
+        Assert.True(File.Exists(Path.Combine(Chosen, Moved)))
+    End Sub
+
+    <Fact>
     Public Sub M3_AuthorCopyrightAndUnwantedDescriptionRules()
         Dim Folder As String = PhotoFolder("a.jpg", "b.jpg")
         Dim EW As ExifWorks = Exif(Path.Combine(Folder, "b.jpg"))

@@ -67,6 +67,18 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub V6_TheDateCorrectionIsOfferedForThePhotoAStartOpens()
+        Dim Folder As String = PhotoFolder("a.jpg", "b.jpg")
+        StartEvent("MyApplication_Startup", New ApplicationServices.StartupEventArgs(New ReadOnlyCollection(Of String)({Path.Combine(Folder, "b.jpg")})))
+        Dim F As frmMain = Start()
+        F.mtbExpDate.Text = "2015:07:04 13:45:20"
+        CallHandler(F, "mtbExpDate_Leave")
+        ' The photo's own date was kept when it was first shown: the correction is offered.
+        Assert.True(F.puChangeAllExpDates.Enabled)
+        Quit(F)
+    End Sub
+
+    <Fact>
     Public Sub S3_SettingsASessionNeverAssignedComeBackWithTheirDefaults()
         Quit(Start(PhotoFolder("a.jpg")))
         StartEvent("MyApplication_Shutdown", EventArgs.Empty)

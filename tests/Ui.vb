@@ -64,6 +64,13 @@ Module Ui
         Dialog.DialogResult = DialogResult.OK
     End Sub
 
+    ''' <summary>Answers a folder dialog with the chosen folder, as its OK button does.</summary>
+    Sub ChooseFolder(ByVal Dialog As Form, ByVal Folder As String)
+        Dim Owner As Object = Dialog.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialog)
+        CType(Owner, FolderBrowserDialog).SelectedPath = Folder
+        Dialog.DialogResult = DialogResult.OK
+    End Sub
+
     Function AllControls(ByVal Parent As Control) As List(Of Control)
         Dim Result As New List(Of Control)
         For Each C As Control In Parent.Controls

@@ -13,6 +13,62 @@ Public Class ViewerTests
         Return F
     End Function
 
+    ''' <summary>A key pressed and let go in the viewer.</summary>
+    Private Shared Sub Key(ByVal F As frmMain, ByVal Pressed As Keys)
+        CallHandler(F, "frmMain_KeyDown", New KeyEventArgs(Pressed))
+        CallHandler(F, "frmMain_KeyUp", New KeyEventArgs(Pressed))
+    End Sub
+
+    <Fact>
+    Public Sub V1_ThePhotoIsShownTurnedByItsOrientationWithItsExifData()
+        Dim F As frmMain = OpenViewer(PhotoFolder("a.jpg"))
+        F.chkShowExif.Checked = True
+        Assert.Equal(New Size(48, 64), F.PictureBox1.Image.Size)
+        Assert.True(F.pnlExif.Visible)
+        Assert.Equal({"f/2.8", "1/250 s", "ISO 200", "TestCam", "52.500000, -4.250000"},
+                     {F.lblDiafragma.Text, F.lblExposureTime.Text, F.lblIsoSpeed.Text, F.lblCameraType.Text, F.lblGPS.Text})
+        Quit(F)
+    End Sub
+
+    <Fact>
+    Public Sub V2_NextPreviousFirstLastAndBackToTheMainPanel()
+        Dim Folder As String = PhotoFolder("a.jpg", "b.jpg", "c.jpg")
+        ' The viewer goes through the photos in the order the folder lists them.
+        Dim Order() As String = Directory.GetFiles(Folder, "*.jpg").Select(Function(N) Path.GetFileNameWithoutExtension(N)).ToArray
+        Dim F As frmMain = OpenViewer(Folder)
+        Assert.Equal(Order(0), F.edtFile.Text)
+        F.btnNext.PerformClick()
+        Assert.Equal(Order(1), F.edtFile.Text)
+        F.btnPrevious.PerformClick()
+        Assert.Equal(Order(0), F.edtFile.Text)
+        Key(F, Keys.Control Or Keys.End)
+        Assert.Equal(Order(2), F.edtFile.Text)
+        Assert.False(F.btnNext.Enabled Or F.puNext.Enabled)
+        F.puFirst.PerformClick()
+        Assert.Equal(Order(0), F.edtFile.Text)
+        Key(F, Keys.F4)
+        Assert.True(F.pnlMain.Visible)
+        Quit(F)
+    End Sub
+
+    <Fact>
+    Public Sub V15_DisplayModesAreMirroredInTheMenuAndEscStepsBack()
+        Dim F As frmMain = OpenViewer(PhotoFolder("a.jpg"))
+        Key(F, Keys.Control Or Keys.B)
+        Key(F, Keys.F11)
+        F.puShowExifData.PerformClick()
+        F.puShowScrollbar.PerformClick()
+        Assert.Equal({True, True, True, True}, {F.puHideButtons.Checked, F.puFullScreen.Checked, F.chkShowExif.Checked, F.chkShowScrollbar.Checked})
+        Assert.Equal({False, True, True}, {F.pnlButtons.Visible, F.pnlExif.Visible, F.HScrollBar1.Visible})
+        Assert.Equal(FormBorderStyle.None, F.FormBorderStyle)
+        ' Esc leaves full screen first, then shows the buttons again.
+        Key(F, Keys.Escape)
+        Assert.Equal({False, True}, {F.puFullScreen.Checked, F.puHideButtons.Checked})
+        Key(F, Keys.Escape)
+        Assert.Equal({False, True}, {F.puHideButtons.Checked, F.pnlButtons.Visible})
+        Quit(F)
+    End Sub
+
     <Fact>
     Public Sub V4_V5_EditedDescriptionAndDateReachThePhoto()
         Dim Folder As String = PhotoFolder("a.jpg", "b.jpg")
@@ -150,6 +206,22 @@ Public Class ViewerTests
         Assert.Equal({48, 64}, {EW.Width, EW.Height})
         Assert.Equal("Beach  at noon", EW.Description)
         EW.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub V7_AnOddSizedPhotoIsTurnedWithoutAStripOfUnturnedPixels()
+        Dim Folder As String = PhotoFolder()
+        Using Odd As New Bitmap(650, 490)
+            Odd.Save(Path.Combine(Folder, "odd.jpg"), Imaging.ImageFormat.Jpeg)
+        End Using
+        Dim F As frmMain = OpenViewer(Folder)
+        F.btnRotateR.PerformClick()
+        Pump()
+        Quit(F)
+        ' 490 is no whole number of 16-pixel blocks: the partial block at the edge is dropped.
+        Using Turned As New Bitmap(Path.Combine(Folder, "odd.jpg"))
+            Assert.Equal(New Size(480, 650), Turned.Size)
+        End Using
     End Sub
 
     <Fact>

@@ -351,10 +351,11 @@ Partial Public Class frmMain
       EncoderParameters.Param(0) = EncoderParameter
       ' The rotated JPEG goes to the temporary file first, because the Bitmap still holds the
       ' source file open and cannot save over it. Mono's System.Drawing ignores the Transformation
-      ' parameter and drops the EXIF data on saving, so there jpegtran turns the file, keeping them.
+      ' parameter and drops the EXIF data on saving, so there jpegtran turns the file, keeping them;
+      ' -trim drops the edge pixels of a partial block, which a lossless turn cannot move.
       If Environment.OSVersion.Platform = PlatformID.Unix Then
          Dim Angle As String = If(AngleCode = EncoderValue.TransformRotate90, "90", If(AngleCode = EncoderValue.TransformRotate180, "180", "270"))
-         Process.Start("jpegtran", String.Format("-copy all -rotate {0} -outfile ""{1}"" ""{2}""", Angle, TempFile, FileSpec)).WaitForExit()
+         Process.Start("jpegtran", String.Format("-copy all -rotate {0} -trim -outfile ""{1}"" ""{2}""", Angle, TempFile, FileSpec)).WaitForExit()
       Else
          bm.Save(TempFile, ImageCodecInfo, EncoderParameters)
       End If
@@ -447,8 +448,8 @@ Partial Public Class frmMain
 
    Private Sub ShowSelectedImage(ByVal JpegFile As String)
       ' The compare ignores case, so the same path in another spelling does not count as a new
-      ' picture.
-      _NewPicture = (String.Compare(JpegFile, _Files(_Index), True) <> 0)
+      ' picture; one that ValidJpegFile has just found stays new.
+      _NewPicture = _NewPicture Or (String.Compare(JpegFile, _Files(_Index), True) <> 0)
       Dim SelectedFolder As String = Path.GetDirectoryName(JpegFile)
       ' Continues only when the file lies in the working folder or SrcFolderHasImages accepts its
       ' folder.

@@ -385,6 +385,8 @@ Partial Public Class frmMain
         If Not bDummy Then MsgBox("De gekozen map bevat geen foto's", MsgBoxStyle.Exclamation, "Ongeldige map")
 
         _Index = 0
+        ' The photo found is shown as a new picture (ShowSelectedImage).
+        _NewPicture = True
         ' With no files, UBound is -1 and the loop does not run.
         For i = 0 To UBound(_Files)
             If JpegFile = _Files(i) Then
