@@ -32,17 +32,16 @@ Public Class ViewerTests
 
     <Fact>
     Public Sub V2_NextPreviousFirstLastAndBackToTheMainPanel()
-        Dim Folder As String = PhotoFolder("a.jpg", "b.jpg", "c.jpg")
-        ' The viewer goes through the photos in the order the folder lists them.
-        Dim Order() As String = Directory.GetFiles(Folder, "*.jpg").Select(Function(N) Path.GetFileNameWithoutExtension(N)).ToArray
-        Dim F As frmMain = OpenViewer(Folder)
+        ' The viewer goes through the photos by name, whatever order the directory holds them in.
+        Dim Order() As String = {"a", "b", "c", "d"}
+        Dim F As frmMain = OpenViewer(PhotoFolder("a.jpg", "b.jpg", "c.jpg", "d.jpg"))
         Assert.Equal(Order(0), F.edtFile.Text)
         F.btnNext.PerformClick()
         Assert.Equal(Order(1), F.edtFile.Text)
         F.btnPrevious.PerformClick()
         Assert.Equal(Order(0), F.edtFile.Text)
         Key(F, Keys.Control Or Keys.End)
-        Assert.Equal(Order(2), F.edtFile.Text)
+        Assert.Equal(Order(3), F.edtFile.Text)
         Assert.False(F.btnNext.Enabled Or F.puNext.Enabled)
         F.puFirst.PerformClick()
         Assert.Equal(Order(0), F.edtFile.Text)

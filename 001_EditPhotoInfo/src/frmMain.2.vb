@@ -421,6 +421,8 @@ Partial Public Class frmMain
       ' picture as new.
       NrFilesBeforeOperation = UBound(_Files)
       _Files = Directory.GetFiles(_WorkingDir, edtFileMask.Text)
+      ' Mono returns the directory's own order; the photos are walked by name, as Windows lists them.
+      Array.Sort(_Files, StringComparer.OrdinalIgnoreCase)
       _Index = 0
       _NewPicture = Not (UBound(_Files) = NrFilesBeforeOperation)
       If _Files.Length > 0 Then

@@ -265,6 +265,8 @@ Partial Public Class frmMain
             End If
             ' Next check if there are pictures left
             _Files = Directory.GetFiles(NewFolder, edtFileMask.Text)
+            ' Mono returns the directory's own order; the photos are walked by name, as Windows lists them.
+            Array.Sort(_Files, StringComparer.OrdinalIgnoreCase)
             If _Files.Length > 0 Then
                 ' The working folder, settings and destination change only when some file matches.
                 ' Otherwise the previous _WorkingDir stays and is shown in the tooltip and title.
