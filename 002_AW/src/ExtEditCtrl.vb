@@ -341,10 +341,11 @@ Partial Public Class ExtEditCtrl
             Else
                 If txtEditCtrl.Text <> String.Empty Then
                     Try
-                        ' CInt parses with the current culture. Text outside the Integer range, or
-                        ' a MinValue or MaxValue that cannot be parsed, throws and is reported as
-                        ' an invalid number.
-                        Number = CInt(txtEditCtrl.Text)
+                        ' Only whole numbers parse, and a sign only where the type allows one; a
+                        ' pasted "2.5", or "-5" in a positive field, throws, as does text outside
+                        ' the Integer range or a MinValue or MaxValue that cannot be parsed: all are
+                        ' reported as an invalid number.
+                        Number = Integer.Parse(txtEditCtrl.Text, If(_InputType = enInputChar.PosIntChar, NumberStyles.None, NumberStyles.Integer))
                         'Check MinValue
                         If _MinValue <> String.Empty Then
                             If Number < CInt(_MinValue) Then
