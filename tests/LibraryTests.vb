@@ -46,6 +46,13 @@ Public Class LibraryTests
         Assert.False(ExtEditCtrl.DataChanged)
         Assert.True(Type(Edit, "-4"))
         Assert.True(Edit.InputChanged And ExtEditCtrl.DataChanged)
+        ' A pasted fraction, or a sign in a positive field, is no whole number: No restores.
+        Edit.InputType = ExtEditCtrl.enInputChar.PosIntChar
+        Answer(DialogResult.No, DialogResult.No)
+        Assert.True(Type(Edit, "2.5"))
+        Assert.True(Type(Edit, "-5"))
+        Assert.Equal("-4", Edit.Text)
+        Assert.Contains("Invalid number", Seen.Last)
         ' A required field shows that it is empty by its colour.
         Edit.InputRequired = True
         Edit.Text = ""
@@ -66,16 +73,19 @@ Public Class LibraryTests
         Assert.True(Log.LogFileOpened())
         Log.LogLine("second line")
         Log.Closed()
+        ' A line for a closed log is dropped, and the caller goes on.
+        Log.LogLine("third line")
         Assert.Equal({"first line", "second line"}, File.ReadAllLines(Log.FileSpec))
 
         Dim Csv As New FileObj
         Dim CsvFile As String = Path.Combine(Folder, "data.csv")
         Assert.True(Csv.Opened(CsvFile, FileObj.FileOpenModeT.TextWriteC))
         Csv.WriteField("a,b""c", False)
+        Csv.WriteField("x""y""z,w", False)
         Csv.WriteField("plain", False)
         Csv.WriteBoolField(True, True)
         Csv.Closed()
-        Assert.Equal("""a,b""""c"",plain,True", File.ReadAllText(CsvFile).TrimEnd)
+        Assert.Equal("""a,b""""c"",""x""""y""""z,w"",plain,True", File.ReadAllText(CsvFile).TrimEnd)
         ' An existing file is not written over.
         Assert.False(Csv.Opened(CsvFile, FileObj.FileOpenModeT.TextWriteC))
         Assert.True(Csv.Opened(CsvFile, FileObj.FileOpenModeT.TextReadC))
@@ -84,6 +94,8 @@ Public Class LibraryTests
         Dim Flag As Boolean
         Assert.True(Csv.StringFieldRead(Field))
         Assert.Equal("a,b""c", Field)
+        Assert.True(Csv.StringFieldRead(Field))
+        Assert.Equal("x""y""z,w", Field)
         Assert.True(Csv.StringFieldRead(Field))
         Assert.Equal("plain", Field)
         Assert.True(Csv.BooleanFieldRead(Flag) And Flag)

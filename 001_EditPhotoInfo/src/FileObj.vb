@@ -308,7 +308,8 @@ Public Class FileObj
         ' crash.
         If Not fStopOutput Then
             WriteLine(TextToWrite)
-            fsw.Flush()
+            ' A log that failed to open or is closed has nothing to flush; WriteLine saved the error.
+            If fFileOpenMode <> FileOpenModeT.FileIsClosedC Then fsw.Flush()
         End If
     End Sub
 
@@ -412,7 +413,8 @@ Public Class FileObj
                 REM als een tekst veld (value) de fieldseparator
                 REM bevat moet de tekst wordt omsloten door quotes
                 REM en elke quot verdubbeld wordn in de uitvoer.
-                If TextOutPut.IndexOf(fFieldSeparator) >= 0 Then
+                ' So is a text that begins with a quote, which the reader would take as quoted.
+                If TextOutPut.IndexOf(fFieldSeparator) >= 0 Or TextOutPut.StartsWith(QuotesC) Then
                     ' Example: a,b"c is written as "a,b""c" when the separator is a comma.
                     TextOutPut = TextToWrite.Replace(QuotesC, QuotesC + QuotesC)
                     TextOutPut = QuotesC + TextOutPut + QuotesC
@@ -512,16 +514,17 @@ Public Class FileObj
                 '  column = "aaaa""bbbb"  
                 '                  ^       = quoted Closing quote 
                 '
-                If fFieldsLine(fldClosingQuoteIndex + 1) = QuotesC Then
+                Do While fldClosingQuoteIndex < fFieldsLine.Length - 1 AndAlso fFieldsLine(fldClosingQuoteIndex + 1) = QuotesC
                     ' 
                     ' er is weer een closing quote gevonden, dit geeft een
                     ' geneste quote
                     ' 
                     fldClosingQuoteIndex = fldClosingQuoteIndex + 1
-                    ' After one doubled quote, the next quote found is taken as the closing quote.
+                    ' Each doubled quote is skipped; the first quote not followed by another is the
+                    ' closing quote.
                     Dim i As Integer = fFieldsLine.IndexOf(QuotesC, fldClosingQuoteIndex + 1)
                     If i > 0 Then fldClosingQuoteIndex = i
-                End If
+                Loop
                 '
                 ' Zet field separator na de volgende closing quote
                 ' Gebruik vooruit buitten column = fldClosingquoteIndex
