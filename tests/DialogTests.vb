@@ -34,6 +34,22 @@ Public Class DialogTests
         Pump()
         Assert.Contains("opgeslagen", Seen.Last)
         Assert.False(Settings.PictLink)
+
+        ' Yes to save with a missing site folder, and Yes to correct it, keeps the dialog open.
+        Dim StayedOpen As Boolean
+        AnswerWith(Sub(D)
+                       Dim O As Options = CType(D, Options)
+                       Type(O.edtSiteMap, Path.Combine(Settings.SiteMap, "missing"))
+                       Answer(DialogResult.Yes, DialogResult.Yes)
+                       O.Close()
+                       Pump()
+                       StayedOpen = O.Visible
+                       Answer(DialogResult.No)
+                       O.Cancel_Button.PerformClick()
+                   End Sub)
+        F.btnOptions.PerformClick()
+        Pump()
+        Assert.True(StayedOpen)
         Quit(F)
     End Sub
 
@@ -58,6 +74,38 @@ Public Class DialogTests
         Using Copy As New Bitmap(Path.Combine(Copies, "a.jpg"))
             Assert.Equal(New Size(32, 24), Copy.Size)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub V10_ThePhotoFolderIsRefusedAndAFailedSaveCanBeTriedAgain()
+        Dim Folder As String = PhotoFolder("a.jpg")
+        Dim Copies As String = Path.Combine(Folder, "copies")
+        Settings.SaveConvImgFolder = Folder
+        Dim F As frmMain = Start(Folder)
+        F.btnViewer.PerformClick()
+        Pump()
+        AnswerWith(Sub(D)
+                       Dim S As frmSaveImage = CType(D, frmSaveImage)
+                       Answer(DialogResult.OK)
+                       S.OK_Button.PerformClick()
+                       Pump()
+                       ' A folder that is not there fails the save; once made, OK saves.
+                       Settings.SaveConvImgFolder = Copies
+                       Answer(DialogResult.OK)
+                       S.OK_Button.PerformClick()
+                       Pump()
+                       Directory.CreateDirectory(Copies)
+                       S.OK_Button.PerformClick()
+                       If S.Visible Then S.Close()
+                   End Sub)
+        F.btnSave.PerformClick()
+        Pump()
+        Quit(F)
+        Assert.Contains(Seen, Function(S) S.Contains("may not be the photo folder"))
+        Using Photo As New Bitmap(Path.Combine(Folder, "a.jpg"))
+            Assert.Equal(New Size(64, 48), Photo.Size)
+        End Using
+        Assert.True(File.Exists(Path.Combine(Copies, "a.jpg")))
     End Sub
 
     ''' <summary>
@@ -92,6 +140,25 @@ Public Class DialogTests
         Assert.False(LocationTaken("N91.0", "4.3", D))
         Assert.False(LocationTaken("52.1", "E181.5", D))
         Assert.False(LocationTaken("52.1", "N4.3", D))
+        ' Refused too: a fraction beyond the range, a space inside the number.
+        Assert.False(LocationTaken("N90.5", "4.3", D))
+        Assert.False(LocationTaken("5 .1", "4.3", D))
+        ' Closing with a refused entry and Yes to save keeps the dialog open for its correction.
+        Dim StayedOpen As Boolean
+        D = New AskLocationForm
+        AnswerWith(Sub(Dlg)
+                       Dim L As AskLocationForm = CType(Dlg, AskLocationForm)
+                       Type(L.edtLat, "52")
+                       Type(L.edtLon, "4.3")
+                       Answer(DialogResult.Yes)
+                       L.Close()
+                       Pump()
+                       StayedOpen = L.Visible
+                       Answer(DialogResult.No)
+                       L.Cancel_Button.PerformClick()
+                   End Sub)
+        D.ShowDialog()
+        Assert.True(StayedOpen)
     End Sub
 
     <Fact>
@@ -102,6 +169,14 @@ Public Class DialogTests
                 Undated.Save(Path.Combine(Folder, Name), ImageFormat.Jpeg)
             End Using
         Next
+        ' b's date is no date: skipped, it keeps its file date, not the one entered for a.
+        Dim B As String = Path.Combine(Folder, "b.jpg")
+        Dim NoDate As New ExifWorks(B)
+        NoDate.DateTimeOrgStr = "0000:00:00 00:00:00"
+        NoDate.ExifDataSaved(B & ".tmp")
+        NoDate.Dispose()
+        File.Copy(B & ".tmp", B, True)
+        Dim FileDateB As DateTime = File.GetLastWriteTime(B)
         Dim F As frmMain = Start(Folder)
         F.rbAddNothing.Checked = True
         F.chkChangeFileDate.Checked = True
@@ -122,12 +197,13 @@ Public Class DialogTests
         Pump()
         Assert.Equal(4, Seen.Count - Asked)
         Dim Dated As New List(Of String)
-        For Each Photo As String In Directory.GetFiles(Folder)
+        For Each Photo As String In Directory.GetFiles(Folder, "*.jpg")
             Dim EW As New ExifWorks(Photo)
-            If EW.DateTimeOrgStr.Length > 0 Then Dated.Add(EW.DateTimeOrgStr)
+            Dated.Add(EW.DateTimeOrgStr)
             EW.Dispose()
         Next
-        Assert.Equal({"2020:01:02 03:04:05"}, Dated)
+        Assert.Equal({"", "", "0000:00:00 00:00:00", "2020:01:02 03:04:05"}, Dated.OrderBy(Function(D) D, StringComparer.Ordinal))
+        Assert.Equal(FileDateB, File.GetLastWriteTime(B))
         Assert.Contains("no recording date entered.", F.txtMemo.Text)
         Assert.Contains("no recording date entered, stopped.", F.txtMemo.Text)
         Quit(F)

@@ -155,7 +155,7 @@ Public Class AskDateTimeForm
         ElseIf ValidOrUnChangedUserInput() = False Then
             e.Cancel = True
         ElseIf _DataChanged Then
-            If MsgBox(RM.GetString("vtxSaveRecDate"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, RM.GetString("vtxDataNotSaved")) = MsgBoxResult.Yes Then
+            If MsgBox(RM.GetString("vtxSaveRecDate"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, RM.GetString("vtxDataNotSaved")) = MsgBoxResult.Yes Then
                 ' The OK handler sets _FormShouldBeClosed and closes again, so the nested close
                 ' skips these prompts.
                 OK_Button.PerformClick()
@@ -163,7 +163,7 @@ Public Class AskDateTimeForm
                 _DataChanged = False
             End If
         ElseIf _DateTimeStr.Length Then
-            If MsgBox(RM.GetString("vtxSaveDefaultRecDate"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, RM.GetString("vtxDataNotSaved")) = MsgBoxResult.Yes Then
+            If MsgBox(RM.GetString("vtxSaveDefaultRecDate"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, RM.GetString("vtxDataNotSaved")) = MsgBoxResult.Yes Then
                 _DataChanged = True
                 OK_Button.PerformClick()
             Else

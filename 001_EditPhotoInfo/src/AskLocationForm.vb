@@ -68,18 +68,18 @@ Public Class AskLocationForm
                 Result = (LatLonString(0) = "+") Or (LatLonString(0) = "-") Or (Char.IsDigit(LatLonString(0)))
             End If
             P = LatLonString.Length - 1
-            Do While Result And (P > 1)
+            Do While Result And (P > 0)
                 Result = Char.IsDigit(LatLonString(P)) Or ((LatLonString(P) = ".") And (P = N))
                 P -= 1
             Loop
             If Result Then ' check range of value
-                ' Only the part before the separator is compared, without its sign. For "-33.5",
-                ' 33 is checked against 90.
-                P = Math.Abs(CInt(LatLonString.Substring(0, N)))
+                ' The whole value is compared, without its sign. For "-33.5", 33.5 is checked
+                ' against 90; Val reads the "." whatever the culture.
+                Dim Value As Double = Math.Abs(Val(LatLonString))
                 If Lat Then
-                    Result = P <= 90
+                    Result = Value <= 90
                 Else
-                    Result = P <= 180
+                    Result = Value <= 180
                 End If
             End If
             If Result Then
@@ -159,12 +159,14 @@ Public Class AskLocationForm
 
     Private Sub AskLocationForm_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If ExtEditCtrl.DataChanged Then
-            Dim MB_Result As MsgBoxResult = MsgBox(RM.GetString("vtxDataChangedSaveIt"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical _
+            Dim MB_Result As MsgBoxResult = MsgBox(RM.GetString("vtxDataChangedSaveIt"), MsgBoxStyle.YesNo _
                                                    Or MsgBoxStyle.Question _
                                                    , RM.GetString("vtxDataNotSaved"))
             If MB_Result = MsgBoxResult.Yes Then
-                ' Yes runs the same validation as the OK button.
+                ' Yes runs the same validation as the OK button; a refused entry keeps the dialog
+                ' open for its correction.
                 OK_Button.PerformClick()
+                e.Cancel = ExtEditCtrl.DataChanged
             Else
                 ExtEditCtrl.DataChanged = False
             End If

@@ -122,8 +122,10 @@ Public Class Options
     Private Sub Options_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyClass.FormClosing
         If ExtEditCtrl.DataChanged = True Then
             If (MsgBox("U heeft gegevens gewijzigd." & vbCrLf & "Moeten deze wijzigingen opgeslagen worden?", MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, "Data niet opgeslagen") = MsgBoxResult.Yes) Then
-                ' Saving goes through the OK handler, so the site folder check also applies here.
+                ' Saving goes through the OK handler, so the site folder check also applies here;
+                ' a folder kept for correction keeps the dialog open.
                 OK_Button.PerformClick()
+                e.Cancel = ExtEditCtrl.DataChanged
             Else
                 ExtEditCtrl.DataChanged = False
                 Exit Sub

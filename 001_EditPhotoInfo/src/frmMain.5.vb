@@ -99,19 +99,18 @@ Partial Public Class frmMain
     ''' unchanged and CancellAll takes the dialog's CancelAll.
     ''' </summary>
     Private Function DateTimeEntered(ByVal TheFileSpec As String, ByVal Image As Bitmap, ByRef DateTime As String, ByRef CancellAll As Boolean) As Boolean
-        Dim dlg As AskDateTimeForm
-
-        dlg = New AskDateTimeForm
-        dlg.DateTimeStr = DateTime
-        dlg.FileSpec = TheFileSpec
-        dlg.Image = Image
-        If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            DateTime = dlg.DateTimeStr
-            Return True
-        Else
-            CancellAll = dlg.CancelAll
-            Return False
-        End If
+        Using dlg As New AskDateTimeForm
+            dlg.DateTimeStr = DateTime
+            dlg.FileSpec = TheFileSpec
+            dlg.Image = Image
+            If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                DateTime = dlg.DateTimeStr
+                Return True
+            Else
+                CancellAll = dlg.CancelAll
+                Return False
+            End If
+        End Using
     End Function
 
     Public Function FileExtReNamedAutomatically(ByVal OrgFileSpec As String, ByRef UsedFilename As String, ByRef ErrorMsg As String) As Boolean
@@ -343,17 +342,17 @@ Partial Public Class frmMain
             EW.Dispose()
             Try
                 My.Computer.FileSystem.CopyFile(TempFile, FileSpec, True)
+                Result = True
             Catch ex As Exception
                 If MsgBox(RM.GetString("vtxReadOnlyError") & vbCrLf & vbCrLf & ex.ToString, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical) = MsgBoxResult.Cancel Then Abort = True
             End Try
 
             Try
                 My.Computer.FileSystem.DeleteFile(TempFile)
-                ' Result is True only if the delete succeeded and Cancel was not chosen on a copy
-                ' error.
-                If Not Abort Then Result = True
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                ' Result is True only if both the copy and the delete succeeded.
+                Result = False
             End Try
         End If
         Return Result
@@ -366,6 +365,7 @@ Partial Public Class frmMain
         '               False   Error
         '
         Dim Result As Boolean = False
+        Dim Copied As Boolean = False
 
         Abort = False
         If Not EW.ExifDataSaved(TempFile) Then
@@ -380,6 +380,7 @@ Partial Public Class frmMain
             DisposePicture()
             Try
                 My.Computer.FileSystem.CopyFile(TempFile, FileSpec, True)
+                Copied = True
             Catch ex As Exception
                 If MsgBox(RM.GetString("vtxReadOnlyError") & vbCrLf & vbCrLf & ex.ToString, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical) = MsgBoxResult.Cancel Then Abort = True
             End Try
@@ -401,8 +402,8 @@ Partial Public Class frmMain
                 End Try
             End If
         End If
-        ' Cancel on a copy error forces False, even after a reload.
-        If Abort Then Result = False
+        ' A copy error forces False, even after a reload.
+        If Abort Or Not Copied Then Result = False
         Return Result
     End Function
 

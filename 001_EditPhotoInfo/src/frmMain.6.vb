@@ -120,9 +120,8 @@ Partial Public Class frmMain
                         If EW.Description.Length <> DescrLength Then
                             HasChanged = True
                         End If
-                        ' An empty search text is found at index 0 in every string, so every
-                        ' description gets cleared.
-                        If EW.Description.IndexOf(edtRemoveInDescr.Text) >= 0 Then
+                        ' An empty search text removes nothing; it would be found in every string.
+                        If edtRemoveInDescr.Text.Length > 0 AndAlso EW.Description.IndexOf(edtRemoveInDescr.Text) >= 0 Then
                             EW.Description = ""
                             LogLine(String.Format(RM.GetString("vtxTextRemoved"), ScreenMsg, edtRemoveInDescr.Text))
                             HasChanged = True
@@ -158,11 +157,14 @@ Partial Public Class frmMain
                         ' ends the whole run instead of only this file.
                         If DatumTijdOpNaamGeprobeerd Then
                             LogLine(String.Format(RM.GetString("vtxNoExpDateEnteredStopped"), ScreenMsg))
+                            EW.Dispose()
                             Exit For
                         Else
                             LogLine(String.Format(RM.GetString("vtxNoExpDateEntered"), ScreenMsg))
                         End If
                         HasChanged = False
+                        ' A malformed date is no date: neither file date nor name takes one.
+                        ValidExifData = False
                     End If
                 End If
                 If HasChanged Then
@@ -402,7 +404,9 @@ Partial Public Class frmMain
         MakeFile.resPath = ResPath
         MakeFile.GoogleEarthPossible = lblGPS.Text.Length > 0 And My.Computer.FileSystem.DirectoryExists(My.Settings.SiteMap)
 
-        If MakeFile.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+        Dim Result As DialogResult = MakeFile.ShowDialog()
+        MakeFile.Dispose()
+        If Result = System.Windows.Forms.DialogResult.OK Then
             If MakeSlideShowPage Then
                 ' After a successful slide page the saved album folder is reused without the file
                 ' dialog.
@@ -719,13 +723,10 @@ Partial Public Class frmMain
             End If
 
             ' And evaluates both calls, so latitude and longitude are both set before the result
-            ' is checked. The file is saved only when both succeed.
-            If EW.SetGpsCoord(True, Lat) And EW.SetGpsCoord(False, Lon) Then
-                If Not ExifDataSaved(EW, EW.FileSpec, Abort) Then
-                End If
+            ' is checked. The file is saved only when both succeed; else False is returned.
+            If Not (EW.SetGpsCoord(True, Lat) And EW.SetGpsCoord(False, Lon) AndAlso ExifDataSaved(EW, EW.FileSpec, Abort)) Then
+                Return False
             End If
-            ' This is logged and True is returned whenever the photo falls inside the track,
-            ' whether or not the save happened.
             LogLine(String.Format(RM.GetString("vtxGpsAddedExt"),
                                   Path.GetFileName(EW.FileSpec),
                                   ExpDateTime.ToString,
@@ -747,16 +748,22 @@ Partial Public Class frmMain
         txtMemo.AppendText(vbNewLine)
 
         For FileIndex = 0 To UBound(_Files)
-            Dim EW As ExifWorks = New ExifWorks(_Files(FileIndex))
+            Dim EW As ExifWorks
+            Try
+                EW = New ExifWorks(_Files(FileIndex))
+            Catch ex As Exception
+                ' A file that is no image is logged and skipped.
+                LogLine(String.Format(RM.GetString("vtxInvFormat"), Path.GetFileName(_Files(FileIndex))))
+                Continue For
+            End Try
             ExpDateTimeStr = EW.DateTimeOrgStr
             If ExpDateTimeStr.Length > 0 And ExifWorks.ValidDateTimeStringConverted(ExpDateTimeStr, ExpDateTimeVal) Then
-                If GpsLocationAdded(EW, ExpDateTimeVal, Abort) Then
-                    ' An abort from the save stops the loop after this file through _EscKey.
-                    If Abort Then
-                        _EscKey = True
-                    End If
-                Else
+                If Not GpsLocationAdded(EW, ExpDateTimeVal, Abort) Then
                     LogLine(String.Format(RM.GetString("vtxGpsNotAdded"), ExpDateTimeStr, Path.GetFileName(_Files(FileIndex))))
+                End If
+                ' An abort from the save stops the loop after this file through _EscKey.
+                If Abort Then
+                    _EscKey = True
                 End If
             Else
                 LogLine(String.Format(RM.GetString("vtxMissingExpDate"), Path.GetFileName(_Files(FileIndex))))
@@ -829,6 +836,7 @@ Partial Public Class frmMain
                     Case Else
                 End Select
             End While
+            .Close()
         End With
         ' A last point that never got a time is dropped from the count.
         If newTrackPoint = False Then

@@ -71,11 +71,13 @@ Partial Public Class frmMain
                     End If
                 End If
             Loop
+            ' An error ends the reading here, so the message names this page.
+            If L Then Exit Do
             LogLine("Read file " & ic.ToString & ": " & Path.GetFileName(HtmlPath))
             ic += 1
-            ' Example: "C:\album\index.html" with ic = 2 gives "C:\album\index2.html". Every
-            ' "index" in the path is replaced.
-            HtmlPath = HP.Replace("index", "index" & ic.ToString)
+            ' Example: "C:\album\index.html" with ic = 2 gives "C:\album\index2.html". Only the
+            ' file name is changed, not a folder with "index" in its name.
+            HtmlPath = Path.Combine(Path.GetDirectoryName(HP), Path.GetFileName(HP).Replace("index", "index" & ic.ToString))
             L = Not File.Exists(HtmlPath)
         Loop
         Select Case ReturnVal
@@ -162,6 +164,7 @@ Partial Public Class frmMain
         ' Needs _Files to be loaded and _Index to be within its bounds.
         frm.FileSpec = _Files(_Index)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click

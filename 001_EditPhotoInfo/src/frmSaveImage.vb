@@ -20,17 +20,23 @@ Public Class frmSaveImage
     Private EW As ExifWorks
 
     ''' <summary>
-    ''' Returns False after logging the error, which keeps the dialog open.
+    ''' Returns False after logging the error, which keeps the dialog open; the photo stays read
+    ''' for the next try.
     ''' </summary>
     Private Function SavePicture() As Boolean
 
         Dim FileSpec As String = IO.Path.Combine(My.Settings.SaveConvImgFolder, IO.Path.GetFileName(_FileSpec))
 
+        ' The copy keeps the photo's file name: a stored folder that is the photo's own is refused
+        ' too, as in btnDstFolder_Click.
+        If String.Compare(My.Settings.SaveConvImgFolder, _WorkingDir, True) = 0 Then
+            MsgBox(String.Format(RM.GetString("vtxWrongDstFolder")), MsgBoxStyle.Exclamation)
+            Return False
+        End If
         ' Only the height is passed; width edits reach the save through the height recalculated in
         ' edtWidth_Validated.
         If Not EW.SmallerImageDataSaved(FileSpec, edtQuality.Text, edtHeight.Text) Then
             frmMain.ShowAndLogLine(EW.ErrorMsg)
-            EW.Dispose()
             Return False
         End If
 
@@ -40,6 +46,7 @@ Public Class frmSaveImage
         Dim ew_prs As New ExifWorks(FileSpec)
 
         frmMain.LogLine(String.Format("Picture saved as {0} in Quality {1}: {2}.", FileSpec, edtQuality.Text, ew_prs.PixelsText))
+        ew_prs.Dispose()
 
         Return True
 
