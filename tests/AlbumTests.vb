@@ -32,6 +32,14 @@ Public Class AlbumTests
         AnswerWith(Sub(D) ChooseFile(D, Path.Combine(AlbumDir, "slides", "a.jpg")))
         F.btnMakeFiles.PerformClick()
         Pump()
+        Assert.True(F.btnShowWPs.Enabled)
+        ' A run that ends early, the album not below the site folder, leaves no waypoints to show.
+        Settings.SiteMap = PhotoFolder()
+        AnswerWith(Sub(D) ChooseFile(D, Path.Combine(AlbumDir, "slides", "a.jpg")))
+        Answer(DialogResult.OK)
+        F.btnMakeFiles.PerformClick()
+        Pump()
+        Assert.False(F.btnShowWPs.Enabled)
         Quit(F)
         Dim Kml As String = File.ReadAllText(Path.Combine(AlbumDir, "map.kml"))
         Assert.Equal(2, Kml.Split({"<Placemark>"}, StringSplitOptions.None).Length - 1)
@@ -70,9 +78,19 @@ Public Class AlbumTests
     Public Sub V14_ThePanoramaPageIsWrittenFromTheTemplateAndTheSlideScriptGetsItsEntry()
         Dim Photos As String = PhotoFolder("a.jpg")
         Using Wide As New Bitmap(300, 100)
-            Wide.Save(Path.Combine(Photos, "pan.jpg"), ImageFormat.Jpeg)
+            Wide.Save(Path.Combine(Photos, "pan.tmp"), ImageFormat.Jpeg)
         End Using
+        ' The panorama has a position: its Google Earth file goes beside the page, in a folder
+        ' whose name has a space, on a site without a URL.
+        Dim EW As New ExifWorks(Path.Combine(Photos, "pan.tmp"))
+        EW.SetGpsCoord(True, 52.5)
+        EW.SetGpsCoord(False, 4.25)
+        EW.ExifDataSaved(Path.Combine(Photos, "pan.jpg"))
+        EW.Dispose()
         Dim AlbumDir As String = Album(Photos, "a.jpg", "pan.jpg")
+        Directory.Move(AlbumDir, AlbumDir & " 2")
+        AlbumDir &= " 2"
+        Settings.SiteURL = ""
         Dim F As frmMain = Start(Photos)
         F.btnViewer.PerformClick()
         Pump()
@@ -84,6 +102,7 @@ Public Class AlbumTests
                        Dim P As MakePanoramaForm = CType(D, MakePanoramaForm)
                        P.chkNoPanWebPage.Checked = False
                        P.chkShowInBrowser.Checked = False
+                       P.chkGoogleLink.Checked = True
                        Type(P.edtHeight, "150")
                        P.OK_Button.PerformClick()
                    End Sub)
@@ -97,6 +116,8 @@ Public Class AlbumTests
         Assert.Contains("javascript:closeSlide()", Page)
         Assert.Contains("href=""../index.html?0"" title=""Previous"">Previous</a>", Page)
         Assert.DoesNotContain("[", Page.Replace("[W], [H]", ""))
+        Assert.Contains("javascript:OpenGoogleEarth()", Page)
+        Assert.Contains("<coordinates>4.250000,52.500000", File.ReadAllText(Path.Combine(AlbumDir, "slides", "panp.kml")))
         Assert.True(File.Exists(Path.Combine(AlbumDir, "slides", "panoramascripts.js")))
         Using Shrunken As New Bitmap(Path.Combine(AlbumDir, "slides", "pan.jpg"))
             Assert.Equal(150, Shrunken.Height)
@@ -112,7 +133,8 @@ Public Class AlbumTests
         End Using
         Dim AlbumDir As String = Album(Photos, "pan.jpg")
         Dim Script As String = Path.Combine(AlbumDir, "slidePage.js")
-        File.AppendAllText(Script, "var wImg = [" & vbLf & "300," & vbLf & "];" & vbLf & "var hImg = [" & vbLf & "100," & vbLf & "];" & vbLf)
+        ' The closing line of a block may be indented.
+        File.AppendAllText(Script, "var wImg = [" & vbLf & "300," & vbLf & "  ];" & vbLf & "var hImg = [" & vbLf & "100," & vbLf & "];" & vbLf)
         Settings.PanShowInBrowser = True
         Dim F As frmMain = Start(Photos)
         F.btnViewer.PerformClick()
@@ -133,6 +155,36 @@ Public Class AlbumTests
             Assert.Equal(New Size(450, 150), Picture.Size)
         End Using
         Assert.Contains("var wImg = [" & vbLf & "450," & vbLf & "];" & vbLf & "var hImg = [" & vbLf & "150," & vbLf & "];", File.ReadAllText(Script).Replace(vbCr, ""))
+    End Sub
+
+    <Fact>
+    Public Sub V14_AnExternalPageForASlideTheScriptDoesNotNameIsRefused()
+        Dim Photos As String = PhotoFolder()
+        Using Wide As New Bitmap(300, 100)
+            Wide.Save(Path.Combine(Photos, "pan.jpg"), ImageFormat.Jpeg)
+        End Using
+        Dim AlbumDir As String = Album(Photos, "pan.jpg")
+        ' The slide show finds the photo by its bare name; the external page looks under slides/.
+        Dim Script As String = Path.Combine(AlbumDir, "slidePage.js")
+        File.WriteAllText(Script, "var srcImg = [" & vbLf & "'pan.jpg'," & vbLf & "];" & vbLf)
+        Dim F As frmMain = Start(Photos)
+        F.btnViewer.PerformClick()
+        Pump()
+        AnswerWith(Sub(D) ChooseFile(D, Path.Combine(AlbumDir, "slides", "pan.jpg")))
+        AnswerWith(Sub(D)
+                       Dim P As MakePanoramaForm = CType(D, MakePanoramaForm)
+                       P.chkNoPanWebPage.Checked = False
+                       P.chkShowInBrowser.Checked = False
+                       P.edtExtPanPage.Text = "http://pages.example/pan.html"
+                       P.chkExtPanPage.Checked = True
+                       Answer(DialogResult.OK)
+                       P.OK_Button.PerformClick()
+                   End Sub)
+        F.puWebpage.PerformClick()
+        Pump()
+        Quit(F)
+        Assert.Contains("can't find the slide", Seen.Last)
+        Assert.DoesNotContain("panFiles", File.ReadAllText(Script))
     End Sub
 
     <Fact>

@@ -30,6 +30,14 @@ Public Class MainPanelTests
         F.edtFileMask.Text = "*.*"
         CallHandler(F.edtFileMask, "OnValidated")
         Assert.Equal("3", F.lblNrofPictures.Text)
+        ' Only .db files are deleted, not the photos of a folder whose name holds ".db".
+        Dim Dotted As String = Path.Combine(PhotoFolder(), "trip.db")
+        Directory.CreateDirectory(Dotted)
+        File.Copy(SamplePhoto, Path.Combine(Dotted, "a.jpg"))
+        AnswerWith(Sub(Dialog) ChooseFile(Dialog, Path.Combine(Dotted, "a.jpg")))
+        F.btnBrowse.PerformClick()
+        Pump()
+        Assert.True(File.Exists(Path.Combine(Dotted, "a.jpg")))
         Quit(F)
     End Sub
 
@@ -85,6 +93,10 @@ Public Class MainPanelTests
         F.edtRemoveInDescr.Text = "noon"
         F.btnExecute.PerformClick()
         Pump()
+        ' An empty search text removes nothing.
+        F.edtRemoveInDescr.Text = ""
+        F.btnExecute.PerformClick()
+        Pump()
         Quit(F)
         EW = Exif(Path.Combine(Folder, "a.jpg"))
         ' The description with the unwanted text is cleared; the other one loses its control characters.
@@ -126,6 +138,8 @@ Public Class MainPanelTests
         EW.ExifDataSaved(Path.Combine(Folder, "b.tmp"))
         EW.Dispose()
         File.Copy(Path.Combine(Folder, "b.tmp"), Path.Combine(Folder, "b.jpg"), True)
+        ' A file that is no photo is skipped; the run goes on.
+        File.WriteAllText(Path.Combine(Folder, "0.jpg"), "no photo")
         Dim Gpx As String = Path.Combine(Folder, "track.gpx")
         File.WriteAllText(Gpx, "<?xml version=""1.0""?><gpx><trk><trkseg>" &
             "<trkpt lat=""52.0"" lon=""4.0""><time>2015-07-04T13:44:00</time></trkpt>" &

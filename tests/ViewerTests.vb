@@ -36,6 +36,10 @@ Public Class ViewerTests
         Dim Order() As String = {"a", "b", "c", "d"}
         Dim F As frmMain = OpenViewer(PhotoFolder("a.jpg", "b.jpg", "c.jpg", "d.jpg"))
         Assert.Equal(Order(0), F.edtFile.Text)
+        ' First on the first photo loads it again and releases the picture shown before.
+        Dim Shown As Image = F.PictureBox1.Image
+        F.puFirst.PerformClick()
+        Assert.Throws(Of ArgumentException)(Function() Shown.Width)
         F.btnNext.PerformClick()
         Assert.Equal(Order(1), F.edtFile.Text)
         F.btnPrevious.PerformClick()
@@ -192,6 +196,22 @@ Public Class ViewerTests
                          {EW.GetGpsCoord(True, ExifWorks.enGpsFormat.GoogleFormat), EW.GetGpsCoord(False, ExifWorks.enGpsFormat.GoogleFormat), EW.DateTimeOrgStr})
             EW.Dispose()
         Next
+    End Sub
+
+    <Fact>
+    Public Sub V12_S3_ClosingDeletesTheGoogleEarthFileOfAPhotoAndNoOther()
+        Dim F As frmMain = OpenViewer(PhotoFolder("a.jpg"))
+        Dim Mine As String = Path.Combine(Environment.CurrentDirectory, "mine.kml")
+        File.WriteAllText(Mine, "<kml/>")
+        ' Ctrl+click on the position makes a.kml; Mono cannot hand it to the desktop.
+        SetField(F, "_CtrlKeyDown", True)
+        Assert.ThrowsAny(Of Exception)(Sub() CallHandler(F, "lblGPS_LinkClicked", New LinkLabelLinkClickedEventArgs(Nothing, MouseButtons.Left)))
+        Dim Made As String = Path.Combine(Environment.CurrentDirectory, "a.kml")
+        Assert.True(File.Exists(Made))
+        Quit(F)
+        Assert.False(File.Exists(Made))
+        Assert.True(File.Exists(Mine))
+        File.Delete(Mine)
     End Sub
 
     <Fact>

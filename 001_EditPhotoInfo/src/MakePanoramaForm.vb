@@ -330,9 +330,9 @@ Public Class MakePanoramaForm
             rbCopyScriptFile.Checked = True
         End If
         lblDstFile.Text = _FileSpec
-        ' Every ".htm" in the path becomes "p.htm". For example, page12.htm becomes page12p.htm,
-        ' and page12.html becomes page12p.html.
-        lblDstFile.Text = lblDstFile.Text.Replace(".htm", "p.htm")
+        ' Every ".htm" in the path, in any case, becomes "p.htm". For example, page12.htm becomes
+        ' page12p.htm, and page12.html becomes page12p.html.
+        lblDstFile.Text = Replace(lblDstFile.Text, ".htm", "p.htm", Compare:=CompareMethod.Text)
         ' An external panorama page needs a slide page URL. Without one, previous and next links
         ' are read from the existing page instead.
         If _OneSlidePageURL.Length = 0 Then
@@ -432,9 +432,6 @@ Public Class MakePanoramaForm
                 NewStr = "<a href=""javascript:ExpandPanorama()"" id=""expand""><img src=""[R]/expand.png"" alt=""Expand panorama"" title=""Expand panorama "">" _
                          & "</a>" & RestoreSPanLink
                 NewStr = NewStr.Replace("[R]", _resPath)
-                ' The reader on the same path was closed above. Opening the writer truncates the
-                ' file, so PageText is the only copy until it is written back.
-                fw = New IO.StreamWriter(OrgHtmlPath)
                 NewStr = NewStr & PanHtmlFile
                 NewStr = NewStr & RestoreEPanLink
                 PageText = PageText.Replace(MarkPANLINK, NewStr)
@@ -453,6 +450,9 @@ Public Class MakePanoramaForm
                 Else
                     MsgBox(RM.GetString("vtxNoSetVal"), MsgBoxStyle.Critical)
                 End If
+                ' The reader on the same path was closed above. Opening the writer truncates the
+                ' file, so it is opened only now that the new text is whole.
+                fw = New IO.StreamWriter(OrgHtmlPath)
                 fw.Write(PageText)
                 fw.Close()
             End If
@@ -464,7 +464,8 @@ Public Class MakePanoramaForm
     ''' <summary>
     ''' Reads the entries of the panFiles block in the "'name'," form that AddPanFileLinkToJsFile
     ''' writes. With no panFiles header it returns True and an empty collection. A block with no
-    ''' "];" runs past the end of the file and ends up in the Catch, returning False.
+    ''' "];" runs past the end of the file and ends up in the Catch, returning False; the file is
+    ''' closed on every path.
     ''' </summary>
     Private Function GetPanFiles(ByVal jsDataFile As String, ByVal panFiles As Specialized.StringCollection) As Boolean
         Dim fileline As String, NextSlideFound As Boolean = False, CurrentSlideFound As Boolean = False
@@ -472,25 +473,25 @@ Public Class MakePanoramaForm
         Dim i As Integer
 
         Try
-            Dim jsReader As New IO.StreamReader(jsDataFile)
-            ' Vind panFiles
-            Do Until jsReader.EndOfStream Or CurrentSlideFound
-                fileline = Trim(jsReader.ReadLine)
-                CurrentSlideFound = (fileline = txt_var_panFiles)
-            Loop
-            If CurrentSlideFound Then
-                fileline = jsReader.ReadLine
-                Do Until fileline = txt_end_var
-                    ' Drops the opening quote and cuts at the next quote, so each entry line must
-                    ' start with a quote and contain no leading spaces.
-                    fileline = fileline.Substring(1)
-                    i = fileline.IndexOf("'")
-                    fileline = fileline.Substring(0, i)
-                    panFiles.Add(fileline)
-                    fileline = jsReader.ReadLine
+            Using jsReader As New IO.StreamReader(jsDataFile)
+                ' Vind panFiles
+                Do Until jsReader.EndOfStream Or CurrentSlideFound
+                    fileline = Trim(jsReader.ReadLine)
+                    CurrentSlideFound = (fileline = txt_var_panFiles)
                 Loop
-            End If
-            jsReader.Close()
+                If CurrentSlideFound Then
+                    fileline = jsReader.ReadLine
+                    Do Until fileline = txt_end_var
+                        ' Drops the opening quote and cuts at the next quote, so each entry line must
+                        ' start with a quote and contain no leading spaces.
+                        fileline = fileline.Substring(1)
+                        i = fileline.IndexOf("'")
+                        fileline = fileline.Substring(0, i)
+                        panFiles.Add(fileline)
+                        fileline = jsReader.ReadLine
+                    Loop
+                End If
+            End Using
             Return True
         Catch ex As Exception
             msgStr = String.Format("GetPanFiles process failed: {0}", ex.ToString)
@@ -501,39 +502,41 @@ Public Class MakePanoramaForm
 
     ''' <summary>
     ''' The wImg block must come before the hImg block, because the second search continues where
-    ''' the first stopped. Entry lines are stored untrimmed, including their trailing commas.
+    ''' the first stopped. Entry lines are stored untrimmed, including their trailing commas. A
+    ''' closing "];" may be indented; a block without one runs past the end of the file and ends up
+    ''' in the Catch, returning False.
     ''' </summary>
     Private Function GetDimensions(ByVal jsDataFile As String, ByVal wImg As Specialized.StringCollection, ByVal hImg As Specialized.StringCollection) As Boolean
         Dim fileline As String, NextSlideFound As Boolean = False, CurrentSlideFound As Boolean = False
         Dim msgStr As String
 
         Try
-            Dim jsReader As New IO.StreamReader(jsDataFile)
-            Do Until jsReader.EndOfStream Or CurrentSlideFound
-                fileline = Trim(jsReader.ReadLine)
-                CurrentSlideFound = (fileline = txt_var_wImg)
-            Loop
-            If CurrentSlideFound Then
-                fileline = jsReader.ReadLine
-                Do Until fileline = txt_end_var
-                    wImg.Add(fileline)
-                    fileline = jsReader.ReadLine
+            Using jsReader As New IO.StreamReader(jsDataFile)
+                Do Until jsReader.EndOfStream Or CurrentSlideFound
+                    fileline = Trim(jsReader.ReadLine)
+                    CurrentSlideFound = (fileline = txt_var_wImg)
                 Loop
-            End If
-            CurrentSlideFound = False
-            Do Until jsReader.EndOfStream Or CurrentSlideFound
-                fileline = Trim(jsReader.ReadLine)
-                CurrentSlideFound = (fileline = txt_var_hImg)
-            Loop
-            If CurrentSlideFound Then
-                fileline = jsReader.ReadLine
-                Do Until fileline = txt_end_var
-                    hImg.Add(fileline)
+                If CurrentSlideFound Then
                     fileline = jsReader.ReadLine
+                    Do Until fileline.Trim = txt_end_var
+                        wImg.Add(fileline)
+                        fileline = jsReader.ReadLine
+                    Loop
+                End If
+                CurrentSlideFound = False
+                Do Until jsReader.EndOfStream Or CurrentSlideFound
+                    fileline = Trim(jsReader.ReadLine)
+                    CurrentSlideFound = (fileline = txt_var_hImg)
                 Loop
-            End If
-            CurrentSlideFound = False
-            jsReader.Close()
+                If CurrentSlideFound Then
+                    fileline = jsReader.ReadLine
+                    Do Until fileline.Trim = txt_end_var
+                        hImg.Add(fileline)
+                        fileline = jsReader.ReadLine
+                    Loop
+                End If
+                CurrentSlideFound = False
+            End Using
             Return True
         Catch ex As Exception
             msgStr = String.Format("GetDimensions process failed: {0}", ex.ToString)
@@ -664,7 +667,9 @@ Public Class MakePanoramaForm
                 ImgFileSpec = "slides/" & ImgFileSpec
                 ImgFileSpec = ImgFileSpec.Replace(" ", "%20")
                 ImgNr = ImgFiles.IndexOf(ImgFileSpec)
-                If GetPanFiles(jsFile, panFiles) Then
+                If ImgNr < 0 Then
+                    MsgBox("AddEXtPanPage: can't find the slide in " & jsFile)
+                ElseIf GetPanFiles(jsFile, panFiles) Then
                     If panFiles.Count = 0 Then
                         For PanNr = 0 To ImgFiles.Count - 1
                             panFiles.Add("")

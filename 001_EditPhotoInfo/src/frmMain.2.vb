@@ -31,6 +31,7 @@ Partial Public Class frmMain
    Private _LogFileObj As New FileObj
    Private _AlbumFileExtension As String = ""
    Private _LastMapKmlFile As String = ""
+   Private _KmlFilesMade As New List(Of String)
    Private _KMLURL As String = ""
    Private _JpegQuality As Integer = 100
    Private TempFile As String = ""
@@ -70,7 +71,7 @@ Partial Public Class frmMain
          Else
             My.Settings.LastLogFile = .FileSpec
             If LogFileExists Then
-               .LogLine("Program: " & vbCrLf & Application.UserAppDataPath & "\" & Application.ProductName & ".exe")
+               .LogLine("Program: " & vbCrLf & Application.ExecutablePath)
             End If
          End If
       End With
@@ -100,10 +101,8 @@ Partial Public Class frmMain
 
 #Region " Form Methods "
    Private Sub frmMain_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-      ' Every .kml file in the current directory is deleted on exit, not only those this program
-      ' made.
-      Dim Files() As String = Directory.GetFiles(My.Computer.FileSystem.CurrentDirectory, "*.kml")
-      For Each Filespec As String In Files
+      ' The .kml files made to show a photo in Google Earth are deleted on exit; others stay.
+      For Each Filespec As String In _KmlFilesMade
          File.Delete(Filespec)
       Next
       My.Settings.InitNr = CInt(edtInitNr.Text)
@@ -353,17 +352,21 @@ Partial Public Class frmMain
       ' source file open and cannot save over it. Mono's System.Drawing ignores the Transformation
       ' parameter and drops the EXIF data on saving, so there jpegtran turns the file, keeping them;
       ' -trim drops the edge pixels of a partial block, which a lossless turn cannot move.
-      If Environment.OSVersion.Platform = PlatformID.Unix Then
-         Dim Angle As String = If(AngleCode = EncoderValue.TransformRotate90, "90", If(AngleCode = EncoderValue.TransformRotate180, "180", "270"))
-         Process.Start("jpegtran", String.Format("-copy all -rotate {0} -trim -outfile ""{1}"" ""{2}""", Angle, TempFile, FileSpec)).WaitForExit()
-      Else
-         bm.Save(TempFile, ImageCodecInfo, EncoderParameters)
-      End If
-      ' The bitmap must be disposed here, before CopyFile, or the source file would still be
-      ' locked and the overwrite would fail.
-      bm.Dispose()
+      Try
+         If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Dim Angle As String = If(AngleCode = EncoderValue.TransformRotate90, "90", If(AngleCode = EncoderValue.TransformRotate180, "180", "270"))
+            Process.Start("jpegtran", String.Format("-copy all -rotate {0} -trim -outfile ""{1}"" ""{2}""", Angle, TempFile, FileSpec)).WaitForExit()
+         Else
+            bm.Save(TempFile, ImageCodecInfo, EncoderParameters)
+         End If
+      Finally
+         ' The bitmap must be disposed here, also when the save throws, before CopyFile, or the
+         ' source file would still be locked and the overwrite would fail.
+         bm.Dispose()
+      End Try
       Try
          My.Computer.FileSystem.CopyFile(TempFile, FileSpec, True)
+         success = True
       Catch ex As Exception
          ' Cancel sets Abort so the caller can stop a series of rotations; OK lets it carry on
          ' with the next file.
@@ -372,13 +375,12 @@ Partial Public Class frmMain
          End If
       End Try
 
-      ' The temporary file is removed whether or not the copy succeeded; success is decided only
-      ' by this deletion.
+      ' The temporary file is removed whether or not the copy succeeded; success needs both.
       Try
          My.Computer.FileSystem.DeleteFile(TempFile)
-         success = True
       Catch ex As Exception
          MsgBox(ex.ToString)
+         success = False
          Abort = True
       End Try
 

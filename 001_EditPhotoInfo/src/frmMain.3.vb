@@ -51,9 +51,9 @@ Partial Public Class frmMain
                 Case enuAction.actFirst
                     'Get first file in directory
                     _NewPicture = (_Index <> 0)
-                    If _NewPicture Then
-                        DisposePicture()
-                    End If
+                    ' The shown picture is released also when it is the first one already: it is
+                    ' loaded again.
+                    DisposePicture()
                     _Index = 0
                     btnPrevious.Enabled = False
                     btnNext.Enabled = True
@@ -114,18 +114,15 @@ Partial Public Class frmMain
                 Case enuAction.actLast
                     'Get last file in directory
                     _NewPicture = (_Index <> UBound(_Files, 1))
-                    If _NewPicture Then
-                        DisposePicture()
-                    End If
+                    DisposePicture()
                     _Index = UBound(_Files, 1)
                     btnNext.Enabled = False
                     btnPrevious.Enabled = True
 
                     'Display last valid image
                     If Not ImageShowed() Then
-                        ' Unlike actFirst, an unreadable last file closes the viewer instead of
-                        ' searching backwards.
-                        DoAction(enuAction.actCloseViewer)
+                        ' Like actFirst searches onward, an unreadable last file searches backwards.
+                        DoAction(enuAction.actPrevious)
                     End If
 
                 Case enuAction.actCloseViewer

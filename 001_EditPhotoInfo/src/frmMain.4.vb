@@ -250,11 +250,11 @@ Partial Public Class frmMain
 
             ' First delete all *.db files (Thumbs.db files best...)
             _Files = Directory.GetFiles(NewFolder, edtFileMask.Text)
-            ' Every matched file whose path contains ".db" is deleted. A failed delete is reported
+            ' Every matched file with the extension ".db" is deleted. A failed delete is reported
             ' and the loop goes on.
             If _Files.Length > 0 Then
                 For i = 0 To UBound(_Files)
-                    If _Files(i).LastIndexOf(".db") > 0 Then
+                    If Path.GetExtension(_Files(i)).ToLower = ".db" Then
                         Try
                             My.Computer.FileSystem.DeleteFile(_Files(i))
                         Catch Ex As Exception
@@ -531,18 +531,18 @@ Partial Public Class frmMain
         Dim KmlFileName As String = Path.GetFileName(KmlFile)
         KmlFileName = KmlFileName.Replace(" ", "_")
         KmlFile = Path.Combine(Path.GetDirectoryName(KmlFile), KmlFileName)
-        ' Without both SiteMap and SiteURL the path is rewritten in URL style (%20 and forward
-        ' slashes). Otherwise the path stays as is and _KMLURL gets the converted URL.
+        ' The file is written where the path says. Without both SiteMap and SiteURL, _KMLURL gets
+        ' the path in URL style (%20 and forward slashes), else the path converted to its URL.
         If My.Settings.SiteMap.Length = 0 Or My.Settings.SiteURL.Length = 0 Then
-            KmlFile = KmlFile.Replace(" ", "%20")
-            KmlFile = KmlFile.Replace("\", "/")
+            _KMLURL = KmlFile.Replace(" ", "%20")
+            _KMLURL = _KMLURL.Replace("\", "/")
         Else
             _KMLURL = ConvPathToURL(KmlFile)
         End If
         Dim fin As StreamReader = New StreamReader(Path.Combine(_StartupDir, "link.dat"))
-        Dim fout As StreamWriter = New StreamWriter(KmlFile)
         Dim s As String = fin.ReadToEnd
         fin.Close()
+        Dim fout As StreamWriter = New StreamWriter(KmlFile)
         ' The description always names the current picture _Files(_Index), whatever file EW was
         ' opened on.
         s = s.Replace("@description", RM.GetString("vtxPhoto") & " " & Path.GetFileNameWithoutExtension(_Files(_Index)))
@@ -563,9 +563,12 @@ Partial Public Class frmMain
         ' The ".kml" suffix makes Path.ChangeExtension swap only that suffix, so a dot inside the
         ' name survives. Example: "Rome.beach" becomes "Rome.beach.kml", not "Rome.kml".
         GoogleEarthFile = MakeGoogleEarthFile(CurrExf, edtFile.Text & ".kml")
+        CurrExf.Dispose()
         ' MakeGoogleEarthFile returns only the file name, and a bare name was written relative to
         ' the current directory, so the full path is rebuilt from that directory.
-        GoogleEarthFile = Chr(34) & Path.Combine(My.Computer.FileSystem.CurrentDirectory, GoogleEarthFile) & Chr(34)
+        GoogleEarthFile = Path.Combine(My.Computer.FileSystem.CurrentDirectory, GoogleEarthFile)
+        _KmlFilesMade.Add(GoogleEarthFile)
+        GoogleEarthFile = Chr(34) & GoogleEarthFile & Chr(34)
         Process.Start(GoogleEarthFile)
     End Sub
 

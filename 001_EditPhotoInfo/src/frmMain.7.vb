@@ -252,46 +252,46 @@ Partial Public Class frmMain
         Dim IsSrcImg As Boolean = False
         Dim IsItems As Boolean = False
         Try
-            Dim SR As New StreamReader(jsDataFile)
-            While Not SR.EndOfStream And Not Found
-                Line = Trim(SR.ReadLine)
-                IsSrcImg = Line = txt_var_srcImg
-                IsItems = Line = txt_var_items
-                Found = IsSrcImg Or IsItems
-            End While
-            If Found Then
-                Line = SR.ReadLine
-                ' If the file ends before txt_end_var, ReadLine returns Nothing and the string
-                ' calls below throw. The Catch then returns False.
-                While Line <> txt_end_var
-                    If IsSrcImg Then
-                        ' Each srcImg line is taken to start with one character before the name,
-                        ' and the name ends at the next quote.
-                        Line = Line.Substring(1)
-                        P = Line.IndexOf("'")
-                        Line = Line.Substring(0, P)
-                        ' The position in srcImg is the slide number that MakeMapKMLFile puts
-                        ' after "?M", so the order of the lines must be kept.
-                        srcImg.Add(Line)
-                        Line = SR.ReadLine
-                    Else
-                        P = Line.IndexOf("src: '")
-                        If P > 0 Then
-                            ' This keeps the text between "src: '" and the last two characters of
-                            ' the line. Example: for "    src: 'slides/a.jpg'," P is 4, the start
-                            ' is 10, and the length is 24 - 12 = 12, so the result is
-                            ' "slides/a.jpg".
-                            Line = Line.Substring(P + 6, Line.Length - (5 + P + 3))
-                            srcImg.Add(Line)
-                        End If
-                        Line = SR.ReadLine
-                    End If
+            Using SR As New StreamReader(jsDataFile)
+                While Not SR.EndOfStream And Not Found
+                    Line = Trim(SR.ReadLine)
+                    IsSrcImg = Line = txt_var_srcImg
+                    IsItems = Line = txt_var_items
+                    Found = IsSrcImg Or IsItems
                 End While
-            Else
-                ShowAndLogLine(String.Format("GetSlideImageNames process failed: '{0}' or '{1}' not found.", txt_var_srcImg, txt_var_items))
-                Return False
-            End If
-            SR.Close()
+                If Found Then
+                    Line = SR.ReadLine
+                    ' If the file ends before txt_end_var, ReadLine returns Nothing and the string
+                    ' calls below throw. The Catch then returns False.
+                    While Line <> txt_end_var
+                        If IsSrcImg Then
+                            ' Each srcImg line is taken to start with one character before the name,
+                            ' and the name ends at the next quote.
+                            Line = Line.Substring(1)
+                            P = Line.IndexOf("'")
+                            Line = Line.Substring(0, P)
+                            ' The position in srcImg is the slide number that MakeMapKMLFile puts
+                            ' after "?M", so the order of the lines must be kept.
+                            srcImg.Add(Line)
+                            Line = SR.ReadLine
+                        Else
+                            P = Line.IndexOf("src: '")
+                            If P > 0 Then
+                                ' This keeps the text between "src: '" and the last two characters of
+                                ' the line. Example: for "    src: 'slides/a.jpg'," P is 4, the start
+                                ' is 10, and the length is 24 - 12 = 12, so the result is
+                                ' "slides/a.jpg".
+                                Line = Line.Substring(P + 6, Line.Length - (5 + P + 3))
+                                srcImg.Add(Line)
+                            End If
+                            Line = SR.ReadLine
+                        End If
+                    End While
+                Else
+                    ShowAndLogLine(String.Format("GetSlideImageNames process failed: '{0}' or '{1}' not found.", txt_var_srcImg, txt_var_items))
+                    Return False
+                End If
+            End Using
             Return True
         Catch ex As Exception
             ShowAndLogLine(String.Format("GetSlideImageNames process failed: {0}", ex.ToString))
@@ -388,6 +388,8 @@ Partial Public Class frmMain
             OnePage = False
         End If
         _LastMapKmlFile = ""
+        ' Without a map file there are no waypoints to show, until this run has written one.
+        btnShowWPs.Enabled = False
         KmlURL = ""
         LogLine(String.Format(RM.GetString("vtxStartWPs"), My.Settings.AlbumFolder))
         txtMemo.AppendText(vbCrLf)
@@ -453,6 +455,7 @@ Partial Public Class frmMain
                                 ShowAndLogLine("MakeMapKMLFile error, not found: " & fName)
                                 ' One image missing from the slide list ends the whole run, and
                                 ' map.kml is not written.
+                                EW.Dispose()
                                 Exit Sub
                             End If
                             SlideURL = OnePageSlidePageURL & "?M" & SlideNr.ToString
@@ -498,8 +501,8 @@ Partial Public Class frmMain
             End If
         Next
 
-        ' After an abort, no map.kml is written, _LastMapKmlFile stays empty and btnShowWPs keeps
-        ' its state.
+        ' After an abort, no map.kml is written, _LastMapKmlFile stays empty and btnShowWPs stays
+        ' disabled.
         If Not _EscKey Then
             _LastMapKmlFile = IO.Path.Combine(KmlDir, "map.kml")
             Dim SW As New StreamWriter(_LastMapKmlFile)
