@@ -34,7 +34,7 @@ Partial Public Class frmMain
         Dim ePos As Integer = -1
         Dim ReturnVal As Integer = 0
         Dim HP As String = HtmlPath
-        Dim ic As String = 1
+        Dim ic As Integer = 1
         Dim L As Boolean = False
         ' Reads index.htm, then index2.htm, index3.htm and so on, until the next numbered file
         ' does not exist or an error ends the loop.
@@ -177,13 +177,13 @@ Partial Public Class frmMain
         DoAction(enuAction.actEdit)
     End Sub
     Private Sub edtDescr_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles edtDescr.Leave
-        Dim b As Boolean = ValidOrUnChangedDescrInput()
+        ValidOrUnChangedDescrInput()
     End Sub
     Private Sub edtFile_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles edtFile.Leave
-        Dim b As Boolean = ValidOrUnChangedFilenameInput(True)
+        ValidOrUnChangedFilenameInput(True)
     End Sub
     Private Sub mtbExpDate_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles mtbExpDate.Leave
-        Dim b As Boolean = ValidOrUnChangedDateTimeInput(True)
+        ValidOrUnChangedDateTimeInput(True)
     End Sub
 
     'Form überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.

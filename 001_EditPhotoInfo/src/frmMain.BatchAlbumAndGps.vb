@@ -323,8 +323,7 @@ Partial Public Class frmMain
 
         ' An album page with a valid index is the normal path. Otherwise, only choosing the
         ' current photo itself can lead to a single test page.
-        If ValidAlbumFolder(NotExpectedImage, imgFileSpec, HtmlFileSpec) Then
-        Else
+        If Not ValidAlbumFolder(NotExpectedImage, imgFileSpec, HtmlFileSpec) Then
             If imgFileSpec = _Files(_Index) Then
                 If MsgBox(RM.GetString("vtxTestpanorama"), MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then
                     MakeSlideShowPage = False
@@ -356,10 +355,8 @@ Partial Public Class frmMain
             MakeFile.OneSlidePageURL = HtmlFileSpec
             Dim OneSlideBaseName As String = Path.GetFileName(HtmlFileSpec) & "?"
 
-            SlideShowScriptFile = Path.ChangeExtension(HtmlFileSpec, "js")
             ' The slide list is read from slidePage.js in the same folder as the index page.
-            SlideShowScriptFile = Path.GetDirectoryName(HtmlFileSpec)
-            SlideShowScriptFile = SlideShowScriptFile & "\slidePage.js"
+            SlideShowScriptFile = Path.GetDirectoryName(HtmlFileSpec) & "\" & slidePageParSS4
 
             If GetSlideImageNames(SlideShowScriptFile, SlideImgNames) Then
                 ' Looks the image up as is, then with spaces written as %20, then under "slides/".
@@ -370,8 +367,7 @@ Partial Public Class frmMain
                 End If
                 If FileIdsIndex < 0 Then
                     FileIdsIndex = SlideImgNames.IndexOf("slides/" & NotExpectedImage)
-                    If ResPath.IndexOf("http://") = 0 Or ResPath.IndexOf("/") = 0 Then
-                    Else
+                    If Not (ResPath.IndexOf("http://") = 0 Or ResPath.IndexOf("/") = 0) Then
                         ResPath = "../" & ResPath
                     End If
                     OneSlideBaseName = "../" & OneSlideBaseName
@@ -478,8 +474,7 @@ Partial Public Class frmMain
                             Exit For
                         End If
                     Next
-                    If ValidFile Then
-                    Else
+                    If Not ValidFile Then
                         MsgBox(String.Format(RM.GetString("vtxMissingJPEGfile"), .FileName), MsgBoxStyle.Exclamation)
                         Return ValidFile
                     End If
@@ -681,7 +676,6 @@ Partial Public Class frmMain
     Private Function GpsLocationAdded(ByVal EW As ExifWorks, ByVal ExpDateTime As Date, ByRef Abort As Boolean) As Boolean
         Dim Lat As Double
         Dim Lon As Double
-        Dim found As Boolean = False
         Dim i As Integer = 0
         Dim TimeDiff As TimeSpan
         Dim ExpTime2 As Date
@@ -806,9 +800,6 @@ Partial Public Class frmMain
                                 _NrTrackPoints += 1
                                 ReDim Preserve _TrackPoints(_NrTrackPoints)
                                 newTrackPoint = False
-
-                            Else
-                                _NrTrackPoints = _NrTrackPoints
                             End If
 
 
@@ -831,9 +822,7 @@ Partial Public Class frmMain
                             InTrkPt = False
                             _TrackPoints(_NrTrackPoints - 1).Time = CDate(.Value)
                             newTrackPoint = True
-                        Else
                         End If
-                    Case Else
                 End Select
             End While
             .Close()

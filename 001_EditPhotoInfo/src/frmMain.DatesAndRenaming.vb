@@ -117,8 +117,6 @@ Partial Public Class frmMain
         Dim NewFileSpec As String
         Dim NewExt As String
         Dim Changed As Boolean = False
-        Dim Dot As Char
-        Dot = ChrW(65)
 
         NewExt = ""
         If Me.rbLowerCaseFileExt.Checked Then
@@ -176,8 +174,6 @@ Partial Public Class frmMain
         Dim Dot As Char
         Dim Add As Byte = 65 '65=A
         Dot = ChrW(Add)
-
-        NewOld = ""
 
         NewExt = ""
         If Me.rbLowerCaseFileExt.Checked Then
@@ -241,7 +237,7 @@ Partial Public Class frmMain
                     ' An existing target is reported and skipped. Companion results never change
                     ' the returned value.
                     If My.Computer.FileSystem.FileExists(NewFileSpec) Then
-                        MsgBox(String.Format(VtxOtherFileExistsAlready2, strfilename, PartNewName))
+                        MsgBox(String.Format(vtxOtherFileExistsAlready, strfilename, PartNewName))
                     Else
                         Try
                             My.Computer.FileSystem.RenameFile(strfilename, PartNewName)
@@ -321,10 +317,9 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Writes EW's EXIF data to TempFile, copies TempFile over FileSpec and deletes TempFile. The
-    ''' Boolean result is returned as an Object.
+    ''' Writes EW's EXIF data to TempFile, copies TempFile over FileSpec and deletes TempFile.
     ''' </summary>
-    Private Function ExifDataSaved(ByRef EW As ExifWorks, ByVal FileSpec As String, ByRef Abort As Boolean) As Object
+    Private Function ExifDataSaved(ByRef EW As ExifWorks, ByVal FileSpec As String, ByRef Abort As Boolean) As Boolean
         '
         '   Result:     True    ExifData saved in Tempfile and next copied to OrgFileSpec
         '                       Tempfile deleted
@@ -358,7 +353,7 @@ Partial Public Class frmMain
         Return Result
     End Function
 
-    Private Function ExifDataSavedWhilePictureDisplayed(ByRef EW As ExifWorks, ByVal FileSpec As String, ByVal ReloadImage As Boolean, ByRef Abort As Boolean) As Object
+    Private Function ExifDataSavedWhilePictureDisplayed(ByRef EW As ExifWorks, ByVal FileSpec As String, ByVal ReloadImage As Boolean, ByRef Abort As Boolean) As Boolean
         '
         '   Result:     True    ExifData saved in Tempfile and next copied to OrgFileSpec
         '                       Tempfile deleted

@@ -37,25 +37,12 @@ Partial Public Class frmMain
    Private TempFile As String = ""
 #End Region
 
-#Region " Controls "
-#End Region
-
    Public Sub New()
       InitializeComponent()
    End Sub
 
 #Region " Log file operations "
 
-   Public Shared ReadOnly Property VtxOtherFileExistsAlready1() As String
-      Get
-         Return VtxOtherFileExistsAlready2
-      End Get
-   End Property
-   Public Shared ReadOnly Property VtxOtherFileExistsAlready2() As String
-      Get
-         Return vtxOtherFileExistsAlready
-      End Get
-   End Property
    Private Sub OpenLogFile()
       Dim LogFileExists As Boolean
       With _LogFileObj
@@ -84,16 +71,14 @@ Partial Public Class frmMain
       MsgBox(Msg)
    End Sub
    Public Sub LogLine(ByVal Msg As String)
-      With Me
-        txtMemo.AppendText(Msg)
-        txtMemo.AppendText(vbCrLf)
-        ' Refresh repaints the memo at once, so messages appear during long operations before
-        ' control returns to the message loop.
-        txtMemo.Refresh()
-        If Not _LogFileObj.StopOutput Then
+      txtMemo.AppendText(Msg)
+      txtMemo.AppendText(vbCrLf)
+      ' Refresh repaints the memo at once, so messages appear during long operations before
+      ' control returns to the message loop.
+      txtMemo.Refresh()
+      If Not _LogFileObj.StopOutput Then
          _LogFileObj.LogLine(Msg)
-        End If
-      End With
+      End If
    End Sub
 
 #End Region

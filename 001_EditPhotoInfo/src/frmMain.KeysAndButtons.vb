@@ -246,7 +246,7 @@ Partial Public Class frmMain
         Dim Result As Boolean = False
         Dim i As Integer
 
-        If CBool(edtFileMask.Text.Length > 0) And Directory.Exists(NewFolder) Then
+        If edtFileMask.Text.Length > 0 And Directory.Exists(NewFolder) Then
 
             ' First delete all *.db files (Thumbs.db files best...)
             _Files = Directory.GetFiles(NewFolder, edtFileMask.Text)
@@ -374,7 +374,6 @@ Partial Public Class frmMain
         Dim SrcFolder As String
         Dim i As Integer
         Dim Result As Boolean = False
-        Dim bDummy As Boolean
 
         SrcFolder = Path.GetDirectoryName(JpegFile)
         ' check for equality of dest and source folders
@@ -383,8 +382,7 @@ Partial Public Class frmMain
             rbSubFolder.Checked = True
         End If
         ' then re-use SrcFolderHasImages with this folder
-        bDummy = SrcFolderHasImages(SrcFolder)
-        If Not bDummy Then MsgBox("De gekozen map bevat geen foto's", MsgBoxStyle.Exclamation, "Ongeldige map")
+        If Not SrcFolderHasImages(SrcFolder) Then MsgBox("De gekozen map bevat geen foto's", MsgBoxStyle.Exclamation, "Ongeldige map")
 
         _Index = 0
         ' The photo found is shown as a new picture (ShowSelectedImage).
@@ -508,10 +506,7 @@ Partial Public Class frmMain
              " function OpenGoogleMaps() { window.open(" & Chr(34) & "@1" & Chr(34) & ", " & Chr(34) & Chr(34) & ",""""); } " & _
              "</script>"
         End If
-        ' The function's own return variable first holds the map URL. It is then replaced by the
-        ' HTML snippet with that URL put in place of "@1".
-        MakeGoogleMapsLink = GoogleMapsLink(PictureFileSpec)
-        MakeGoogleMapsLink = linkstring.Replace("@1", MakeGoogleMapsLink)
+        Return linkstring.Replace("@1", GoogleMapsLink(PictureFileSpec))
     End Function
 
     Private Sub ShowInGoogleMaps()

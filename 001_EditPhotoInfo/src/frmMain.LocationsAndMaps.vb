@@ -178,8 +178,8 @@ Partial Public Class frmMain
         If Result = Windows.Forms.DialogResult.OK Or Result = Windows.Forms.DialogResult.Yes Then
             _CopiedLonStr = frm.LonStr
             _CopiedLatStr = frm.LatStr
-            ' CStr(0) is "0". Its length is 1, which PasteLocation treats as no exposure date.
-            _CopiedExpDateStr = CStr(0)
+            ' "0" has length 1, which PasteLocation treats as no exposure date.
+            _CopiedExpDateStr = "0"
             puPasteLocation.Enabled = True
             ' Yes only stores the typed location for a later paste. OK also pastes it into the
             ' current image.
@@ -324,7 +324,7 @@ Partial Public Class frmMain
                         Dim KmlURL As String = ConvPathToURL(KmlFile)
                         ' The map page is written before the index page is rewritten, so the new
                         ' link has a target.
-                        MakeMGoogleMapPage(ResDir, KmlURL, IndexDir)
+                        MakeGoogleMapPage(ResDir, KmlURL, IndexDir)
                         Dim SW As New StreamWriter(IndexFile)
                         SW.Write(Html)
                         SW.Close()
@@ -338,7 +338,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub MakeMGoogleMapPage(ResDir As String, KMLPath As String, KMLDir As String)
+    Private Sub MakeGoogleMapPage(ResDir As String, KMLPath As String, KMLDir As String)
         Dim Page, PagePath As String
         Dim SR As StreamReader
         If ResDir.Length > 0 Then
@@ -378,7 +378,7 @@ Partial Public Class frmMain
         Dim FileExists As Boolean = False
         Dim fName, PictPath, Ext, Kml, AlbumDir, HtmlPath, SlideURL As String
         Dim OnePage As Boolean = OnePageSlidePageURL.Length > 0
-        Dim jsFile As String = IO.Path.ChangeExtension(OnePageSlidePageURL, "js")
+        Dim jsFile As String
         Dim SlideImages As New Specialized.StringCollection
         Dim KmlURL As String = ""
         Dim KmlDir As String = ""
@@ -390,7 +390,6 @@ Partial Public Class frmMain
         _LastMapKmlFile = ""
         ' Without a map file there are no waypoints to show, until this run has written one.
         btnShowWPs.Enabled = False
-        KmlURL = ""
         LogLine(String.Format(RM.GetString("vtxStartWPs"), My.Settings.AlbumFolder))
         txtMemo.AppendText(vbCrLf)
         Dim SR As New StreamReader(IO.Path.Combine(_StartupDir, "PreMap.dat"))
@@ -409,8 +408,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
         If OnePage Then
-            jsFile = IO.Path.GetDirectoryName(OnePageSlidePageURL)
-            jsFile &= "\slidePage.js"
+            jsFile = IO.Path.GetDirectoryName(OnePageSlidePageURL) & "\" & slidePageParSS4
             OnePage = My.Computer.FileSystem.FileExists(jsFile)
             If OnePage Then
                 OnePage = GetSlideImageNames(jsFile, SlideImages)
@@ -512,15 +510,14 @@ Partial Public Class frmMain
             SW.Write("  </Folder>" & vbCrLf & "</Document>" & vbCrLf & "</kml>" & vbCrLf)
             SW.Close()
             If chkMakeGoogleMapPage.Checked Then
-                MakeMGoogleMapPage(ResDir, KmlURL, KmlDir)
+                MakeGoogleMapPage(ResDir, KmlURL, KmlDir)
             End If
             btnShowWPs.Enabled = True
         End If
     End Sub
 
     Private Sub btnShowWPs_Click(sender As Object, e As EventArgs) Handles btnShowWPs.Click
-        Dim KmlFile As String = If(_LastMapKmlFile, "")
-        Process.Start(KmlFile)
+        Process.Start(_LastMapKmlFile)
     End Sub
 
     Private Sub btnWebsite_Click(sender As Object, e As EventArgs) Handles btnWebsite.Click

@@ -4,26 +4,6 @@ Imports System.IO
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-
-#Region "RessourceManager"
-#End Region
-
-#Region "ScrollBarWorks"
-#End Region
-
-#Region "Folder/Files variables"
-#End Region
-
-#Region "EditControls"
-#End Region
-
-#Region "ImageStuff"
-#End Region
-
-#Region "MenuConstants"
-#End Region
-
-
     'Sub to handle action menu/keypress
     Private Sub DoAction(ByVal Action As enuAction)
         'Next action only if all data has been saved
@@ -278,14 +258,14 @@ Partial Public Class frmMain
 
     Private Sub ShowExifData()
         'Load Exif Data
-        Dim ExifWorks As New ExifWorks(_Files(_Index))
+        Dim EW As New ExifWorks(_Files(_Index))
 
         Dim CheckExtension As String = Path.GetExtension(_Files(_Index)).ToLower
         ' ToLower makes ".JPG" match as well. Only these two extensions get date, description and
         ' rotation editing.
         Dim SupportedFormat = (CheckExtension = ".jpg") Or (CheckExtension = ".jpeg")
 
-        With ExifWorks
+        With EW
             Text = My.Application.Info.AssemblyName & RM.GetString("vtxFrom") & _Files(_Index)
 
             'Date
@@ -352,7 +332,7 @@ Partial Public Class frmMain
 
             _DataChanged = False
         End With
-        ExifWorks.Dispose()
+        EW.Dispose()
 
     End Sub
 
@@ -430,9 +410,8 @@ Partial Public Class frmMain
 
 
     'True if description not changed or input not valid
-    Private Function ValidOrUnChangedDescrInput()
+    Private Function ValidOrUnChangedDescrInput() As Boolean
         ' Always returns True, so a failed description save never blocks the pending action.
-        Dim returnValue As Integer = 1
         Dim msg As String
         Dim ReloadDisabled As Boolean = False
 
@@ -448,21 +427,21 @@ Partial Public Class frmMain
             'Saving exifdata need to close and release the bitmap
             DisposePicture()
 
-            Dim ExifWorks As New ExifWorks(_Files(_Index))
-            ExifWorks.Description = edtDescr.Text
+            Dim EW As New ExifWorks(_Files(_Index))
+            EW.Description = edtDescr.Text
 
-            If ExifDataSavedWhilePictureDisplayed(ExifWorks, _Files(_Index), True, ReloadDisabled) Then
+            If ExifDataSavedWhilePictureDisplayed(EW, _Files(_Index), True, ReloadDisabled) Then
                 _LastDescriptionText = edtDescr.Text
                 LogLine(msg)
             End If
         End If
 
-        Return CBool(returnValue)
+        Return True
     End Function
 
 
     'TRUE if date not changed or input valid
-    Private Function ValidOrUnChangedDateTimeInput(ByVal ReloadImage As Boolean)
+    Private Function ValidOrUnChangedDateTimeInput(ByVal ReloadImage As Boolean) As Boolean
         Dim ReturnValue As Boolean = True
         Dim msg As String
         Dim ReloadDisabled As Boolean = False
@@ -478,15 +457,15 @@ Partial Public Class frmMain
             ReturnValue = ExifWorks.ValidDateTimeString(mtbExpDate.Text, cursorStart, cursorEnd)
 
             If ReturnValue Then
-                Dim ExifWorks As New ExifWorks(_Files(_Index))
+                Dim EW As New ExifWorks(_Files(_Index))
 
                 msg = String.Format(RM.GetString("vtxNewExpdate"), puFile.Text, _LastDateTimeText, mtbExpDate.Text)
 
                 'Valid -> save data
-                ExifWorks.DateTimeOrgStr = mtbExpDate.Text
+                EW.DateTimeOrgStr = mtbExpDate.Text
 
                 'Saving exifdata needs to close and dispose the bitmap
-                If Not ExifDataSavedWhilePictureDisplayed(ExifWorks, _Files(_Index), ReloadImage, ReloadDisabled) Then
+                If Not ExifDataSavedWhilePictureDisplayed(EW, _Files(_Index), ReloadImage, ReloadDisabled) Then
                     ' The baseline is updated whether or not the save succeeded, so the same edit
                     ' is not prompted for again.
                     _LastDateTimeText = mtbExpDate.Text
@@ -516,7 +495,7 @@ Partial Public Class frmMain
 
 
     'Change filename according to user input
-    Private Function ValidOrUnChangedFilenameInput(ByVal ReloadImage As Boolean)
+    Private Function ValidOrUnChangedFilenameInput(ByVal ReloadImage As Boolean) As Boolean
         Dim ReturnValue As Boolean = True
 
         'If user changed filename
@@ -628,12 +607,12 @@ Partial Public Class frmMain
     'Rotate visible image
     Private Sub RotateImageIfNeeded()
         'read orientation from exif data
-        Dim ExifWorks As New ExifWorks(_Files(_Index))
+        Dim EW As New ExifWorks(_Files(_Index))
         ' Orientation is read and the EXIF reader is disposed before rotating. RotateFlip changes
         ' only the in-memory image, never the file.
         Dim CurOrientation As ExifWorks.Orientations
-        CurOrientation = ExifWorks.Orientation
-        ExifWorks.Dispose()
+        CurOrientation = EW.Orientation
+        EW.Dispose()
 
         'Set correct orientation
         Select Case CurOrientation
@@ -663,7 +642,7 @@ Partial Public Class frmMain
 
 
     'Show image
-    Private Function ImageShowed()
+    Private Function ImageShowed() As Boolean
         Me.Cursor = Cursors.WaitCursor
 
         'What happens if corrupt jpg is loaded (for instance with hex editor)
