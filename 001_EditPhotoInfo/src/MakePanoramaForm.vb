@@ -7,7 +7,7 @@ Public Class MakePanoramaForm
     Dim RM As New Resources.ResourceManager(My.Application.Info.AssemblyName & ".WinFormStrings", System.Reflection.Assembly.GetExecutingAssembly())
     Dim _Dutch As Boolean = False
     Dim _GoogleEarthPossible As Boolean = True
-    Dim _FileSpec As String = "", _UseSlidesFolder As String = True
+    Dim _FileSpec As String = "", _UseSlidesFolder As Boolean = True
     Dim _OneSlidePageURL As String = "", _Description As String = ""
     Dim _StartupReady As Boolean = False
     Dim _NextImg As String = "", _resPath As String = "", _PictureFileSpec As String = ""
@@ -181,20 +181,16 @@ Public Class MakePanoramaForm
                     ImgNr = ImgFiles.IndexOf(ImgFileSpec)
                     SuccesInt = (ImgNr >= 0)
                     If SuccesInt Then
-                        SuccesInt = GetDimensions(jsFile, hImg, wImg)
+                        SuccesInt = GetDimensions(jsFile, wImg, hImg)
                         If SuccesInt Then
-                            ' GetDimensions was called with hImg and wImg swapped, so the local
-                            ' wImg holds the file's hImg block and the local hImg holds its wImg
-                            ' block. UpdateDimensionsInJsFile swaps them back, so the height goes
-                            ' to the height array and the width to the width array. Each array
-                            ' line keeps a trailing comma.
-                            wImg.Item(ImgNr) = edtHeight.Text & ","
+                            ' Each array line keeps a trailing comma.
+                            hImg.Item(ImgNr) = edtHeight.Text & ","
                             ' VB "/" divides in floating point, and assigning to an Integer rounds
                             ' the result. For example, height 600 and a 5000x1200 picture give
                             ' 600*5000/1200 = 2500.
                             PanImgWidth = CInt(edtHeight.Text) * Exif.Width / Exif.Height
-                            hImg.Item(ImgNr) = PanImgWidth.ToString & ","
-                            SuccesInt = UpdateDimensionsInJsFile(jsFile, hImg, wImg)
+                            wImg.Item(ImgNr) = PanImgWidth.ToString & ","
+                            SuccesInt = UpdateDimensionsInJsFile(jsFile, wImg, hImg)
                             If SuccesInt Then
                                 If chkShowInBrowser.Checked Then
                                     If chkNoPanWebPage.Checked Then
@@ -240,7 +236,7 @@ Public Class MakePanoramaForm
         Else
             With edtHeight
                 If .Text.Length = 0 Then
-                    If MsgBox(RM.GetString("vtxInvalidHeight"), CType(MsgBoxStyle.Critical + MsgBoxStyle.YesNo, MsgBoxStyle)) = MsgBoxResult.No Then
+                    If MsgBox(RM.GetString("vtxInvalidHeight"), MsgBoxStyle.Critical + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                         Me.DialogResult = Windows.Forms.DialogResult.Cancel
                         CleanUp()
                         Exit Sub
@@ -253,7 +249,7 @@ Public Class MakePanoramaForm
             If _UseSlidesFolder Then
                 With edtQuality
                     If .Text.Length = 0 Then
-                        If MsgBox(RM.GetString("vtxInvalidpictureQuality"), CType(MsgBoxStyle.Critical + MsgBoxStyle.YesNo, MsgBoxStyle)) = MsgBoxResult.No Then
+                        If MsgBox(RM.GetString("vtxInvalidpictureQuality"), MsgBoxStyle.Critical + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                             Me.DialogResult = Windows.Forms.DialogResult.Cancel
                             CleanUp()
                             Exit Sub
@@ -468,7 +464,7 @@ Public Class MakePanoramaForm
     ''' closed on every path.
     ''' </summary>
     Private Function GetPanFiles(ByVal jsDataFile As String, ByVal panFiles As Specialized.StringCollection) As Boolean
-        Dim fileline As String, NextSlideFound As Boolean = False, CurrentSlideFound As Boolean = False
+        Dim fileline As String, CurrentSlideFound As Boolean = False
         Dim msgStr As String
         Dim i As Integer
 
@@ -507,7 +503,7 @@ Public Class MakePanoramaForm
     ''' in the Catch, returning False.
     ''' </summary>
     Private Function GetDimensions(ByVal jsDataFile As String, ByVal wImg As Specialized.StringCollection, ByVal hImg As Specialized.StringCollection) As Boolean
-        Dim fileline As String, NextSlideFound As Boolean = False, CurrentSlideFound As Boolean = False
+        Dim fileline As String, CurrentSlideFound As Boolean = False
         Dim msgStr As String
 
         Try
@@ -702,26 +698,23 @@ Public Class MakePanoramaForm
     Public Sub MakeHtmlFile()
         Dim Exif As New ExifWorks(_PictureFileSpec)
         Dim PageText As String, DirPath As String
-        Dim fpath As String, fr As IO.StreamReader, fw As IO.StreamWriter
-        Dim Lval As Integer, NewList As String, ButtonStr As String, NewStr As String
-        Dim UseResponsiveStyle As Boolean
+        Dim fr As IO.StreamReader, fw As IO.StreamWriter
+        Dim Lval As Integer, NewStr As String
         Dim ImgFiles As New Specialized.StringCollection, ImgNameFound As Boolean
-        Dim DescriptionFound As Boolean, ImgNr As Integer, jsFile As String
-        Dim WriterrMsg As String
+        Dim JsFileUpdated As Boolean, ImgNr As Integer, jsFile As String
         Dim panFiles As New Specialized.StringCollection
         Dim OneSlidePage As Boolean = False, DstFile As String
-        Dim DescriMsg As String
-        Dim WandH As Integer
+        Dim KmlFileName As String
+        Dim PanImgWidth As Integer
 
         Me.Cursor = Cursors.WaitCursor
 
-        ' Calculate the width
-        WandH = _AspectRatio * CInt(edtHeight.Text)
+        PanImgWidth = _AspectRatio * CInt(edtHeight.Text)
 
         DstFile = lblDstFile.Text
         If OneSlidePageURL.Length = 0 Then
             If _UseSlidesFolder Then
-                AddPanLink(_FileSpec, IO.Path.GetFileName(DstFile), edtHeight.Text, WandH.ToString)
+                AddPanLink(_FileSpec, IO.Path.GetFileName(DstFile), edtHeight.Text, PanImgWidth.ToString)
             Else
                 ' Without a slides folder, the resource folder is copied next to the page and
                 ' referenced relatively as "res".
@@ -782,11 +775,10 @@ Public Class MakePanoramaForm
                 Else
                     panFiles.Item(ImgNr) = IO.Path.GetFileName(DstFile)
                 End If
-                DescriptionFound = AddPanFileLinkToJsFile(jsFile, panFiles)
+                JsFileUpdated = AddPanFileLinkToJsFile(jsFile, panFiles)
             End If
-            ' DescriptionFound holds the result of the js update. It stays False when GetPanFiles
-            ' fails.
-            If DescriptionFound = False Then
+            ' It stays False when GetPanFiles fails.
+            If JsFileUpdated = False Then
                 Exit Sub
             End If
         End If
@@ -836,18 +828,18 @@ Public Class MakePanoramaForm
         PageText = PageText.Replace("[S]", _PictureFile)
         PageText = PageText.Replace("[H]", edtHeight.Text)
         If GoogleEarthPossible And chkGoogleLink.Checked Then
-            DescriMsg = ""
+            KmlFileName = ""
             ' The .kml file sits next to the page. For example, pan12p.htm gives pan12p.kml.
             If IO.Path.GetExtension(DstFile).ToLower = ".htm" Then
-                DescriMsg = frmMain.MakeGoogleEarthFile(Exif, DstFile.Replace(".htm", ".kml"))
+                KmlFileName = frmMain.MakeGoogleEarthFile(Exif, DstFile.Replace(".htm", ".kml"))
             Else
-                DescriMsg = frmMain.MakeGoogleEarthFile(Exif, DstFile.Replace(".html", ".kml"))
+                KmlFileName = frmMain.MakeGoogleEarthFile(Exif, DstFile.Replace(".html", ".kml"))
             End If
             Dim HTML_LINK1 As String
             HTML_LINK1 = "<a href=""javascript:OpenGoogleEarth()""><img src="""
             HTML_LINK1 = HTML_LINK1 & _resPath & "/google-earth.png"" alt=""" & RM.GetString("vtxShowInGoogleEarth") & """ title=""" & RM.GetString("vtxShowInGoogleEarth") & """></a>"
             HTML_LINK1 = HTML_LINK1 & vbCrLf & "<script type=""text/javascript""> function OpenGoogleEarth() { window.open(""@1"", """",""""); } </script>"
-            NewStr = HTML_LINK1.Replace("@1", DescriMsg)
+            NewStr = HTML_LINK1.Replace("@1", KmlFileName)
             ' This closes the current table cell and opens a 60px one, so [G] must sit inside a td
             ' in the template.
             NewStr = NewStr & "</td>" & vbCrLf & "<td style=""width:60px"">" & frmMain.MakeGoogleMapsLink(_resPath, PictureFileSpec, False)
@@ -855,7 +847,7 @@ Public Class MakePanoramaForm
         Else
             PageText = PageText.Replace("[G]", "&nbsp;")
         End If
-        PageText = PageText.Replace("[W]", WandH.ToString)
+        PageText = PageText.Replace("[W]", PanImgWidth.ToString)
         If rbCopyScriptFile.Checked Then
             PageText = PageText.Replace("[J]", "panoramascripts.js")        ' "J"= javascript (file or URL)
             ' Copy the JS file else it won't automatically be placed into the Synchronization Folder
