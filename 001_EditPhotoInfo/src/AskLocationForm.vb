@@ -7,8 +7,6 @@ Public Class AskLocationForm
        System.Reflection.Assembly.GetExecutingAssembly())
     Property LatStr As String
     Property LonStr As String
-    Dim _FormShouldBeClosed As Boolean = False
-    Dim _CancelClose As Boolean = False
     Dim _StartupReady As Boolean = False
 
     Public Sub New()
@@ -135,7 +133,6 @@ Public Class AskLocationForm
     End Sub
 
     Private Sub Cancel_Button_Click(sender As System.Object, e As System.EventArgs) Handles Cancel_Button.Click
-        _FormShouldBeClosed = True
         ExtEditCtrl.DataChanged = False
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()

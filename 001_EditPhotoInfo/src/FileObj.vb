@@ -151,7 +151,6 @@ Public Class FileObj
 
 
     Public Function Opened(ByVal FileSpec As String, ByVal FileOpenMode As FileOpenModeT) As Boolean
-        Opened = True
         ' One file per object. Opening while another is open is refused, and the error is saved
         ' before ResetError. The caller sees it only if no earlier error was pending.
         Opened = fFileOpenMode = FileOpenModeT.FileIsClosedC

@@ -20,8 +20,6 @@ Public Class Options
         ' stored as "50" and 50 in percent as "50%".
         My.Settings.WpImgWidthStr = edtWpImgWidth.Text
         Select Case cboUnits.SelectedIndex
-            Case 0
-                My.Settings.WpImgWidthStr = My.Settings.WpImgWidthStr
             Case 1
                 My.Settings.WpImgWidthStr = My.Settings.WpImgWidthStr & "%"
 
@@ -53,10 +51,10 @@ Public Class Options
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         If ExtEditCtrl.DataChanged = True Then
             If My.Computer.FileSystem.DirectoryExists(Me.edtSiteMap.Text) = False Then
-                Dim PoFile As String = String.Format(RM.GetString("vtxErrorMap"), Me.edtSiteMap.Text)
+                Dim MsgStr As String = String.Format(RM.GetString("vtxErrorMap"), Me.edtSiteMap.Text)
                 ' No discards all edits and closes with Cancel. Yes keeps the dialog open with the
                 ' folder text selected for correction.
-                If (MsgBox(PoFile, MsgBoxStyle.Critical Or MsgBoxStyle.YesNo, RM.GetString("vtxInvalidEntry")) = MsgBoxResult.No) Then
+                If (MsgBox(MsgStr, MsgBoxStyle.Critical Or MsgBoxStyle.YesNo, RM.GetString("vtxInvalidEntry")) = MsgBoxResult.No) Then
                     ExtEditCtrl.DataChanged = False
                 Else
                     Me.edtSiteMap.SelectAll()
@@ -206,13 +204,13 @@ Public Class Options
         ' A percent width is capped at 100. For example, 250 becomes 100 when switching to
         ' percent, and switching back to pixels does not restore 250.
         If cboUnits.SelectedIndex = 1 Then
-            edtWpImgWidth.MaxValue = CStr(100)
+            edtWpImgWidth.MaxValue = "100"
             ' Val returns 0 for text that is not numeric, so such text is left unchanged.
             If Val(edtWpImgWidth.Text) > 100 Then
                 edtWpImgWidth.Text = "100"
             End If
         Else
-            edtWpImgWidth.MaxValue = CStr(999)
+            edtWpImgWidth.MaxValue = "999"
         End If
         If LoadingReady Then
             ExtEditCtrl.DataChanged = True

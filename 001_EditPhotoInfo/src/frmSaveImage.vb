@@ -1,7 +1,7 @@
 Public Class frmSaveImage
 
     Private _FileSpec As String
-    Private _WorkingDir
+    Private _WorkingDir As String
 
     Private RM As New Resources.ResourceManager(My.Application.Info.AssemblyName & ".WinFormStrings", System.Reflection.Assembly.GetExecutingAssembly)
 

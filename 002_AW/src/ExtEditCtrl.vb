@@ -30,7 +30,7 @@ Partial Public Class ExtEditCtrl
     Private _InvalidFileNameChars() As Char = Path.GetInvalidFileNameChars()
     Private _InvalidPathChars() As Char = Path.GetInvalidPathChars()
     Private _Dutch As Boolean = False
-    Private _KeypathDecimalKey As Boolean = False
+    Private _KeypadDecimalKey As Boolean = False
     Public Enum enInputChar
         AnyChar
         PosIntChar
@@ -215,7 +215,7 @@ Partial Public Class ExtEditCtrl
     End Sub
     Private Sub txtEditCtrl_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEditCtrl.KeyPress
         'Detect the decimal key from the number pad to convert it to the correct siginificate 
-        If _KeypathDecimalKey Then
+        If _KeypadDecimalKey Then
             ' KeyDown has already run for this keystroke, so the flag says whether the number-pad
             ' decimal key was pressed. Its character is swapped for the current culture's decimal
             ' separator so the check below accepts it. CChar keeps only the first character of the
@@ -544,9 +544,9 @@ Partial Public Class ExtEditCtrl
         ' KeyDown fires before KeyPress for the same key, and KeyPress reads this flag. Every
         ' other key clears it, so only the number-pad decimal key is translated.
         If e.KeyCode = Keys.Decimal Then
-            _KeypathDecimalKey = True
+            _KeypadDecimalKey = True
         Else
-            _KeypathDecimalKey = False
+            _KeypadDecimalKey = False
         End If
     End Sub
 #End Region
