@@ -20,7 +20,6 @@ Public Class FileObj
     Private fErrorMsg As String
     Private fError As Boolean
     Private fShowError As Boolean = False
-    Private fLogError As Boolean
     Private fLogFileObj As FileObj
 
     ''' <summary>
@@ -462,7 +461,6 @@ Public Class FileObj
         ' code copy van ExtEditCtrl
         Dim fldText As String = ""
         Dim fldSepIndex As Integer = -1
-        Dim fldStartQuoteIndex As Integer = -1
         Dim fldClosingQuoteIndex As Integer = -1
         Dim IsQuotedText As Boolean = False
         ' Using <= lets a trailing separator yield one final empty field. For "a," the calls

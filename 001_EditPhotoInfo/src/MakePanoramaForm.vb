@@ -13,7 +13,6 @@ Public Class MakePanoramaForm
     Dim _NextImg As String = "", _resPath As String = "", _PictureFileSpec As String = ""
     Dim _PictureFile As String = "", _PreviousImg As String = "", _ClosePage As String = ""
     Dim _AspectRatio As Single
-    Private Const ftxWebpages As String = "Webpages|*.htm; *.html"
     Dim _PhotoIndex As Integer = 0, _ImgCount As Integer = 0
     Const slidePageParSS4 As String = "slidePage.js"
     Const txt_var_panFiles = "var panFiles = ["

@@ -17,7 +17,6 @@ Partial Public Class frmMain
    Private _CopiedExpDateStr As String = ""
    Private _Index As Integer = 0          'index of jpg in string array which is shown in viewer 
    Private _NewPicture As Boolean = True  'true=displaying a new (another) pictures as last
-   Private _NewMinOldExpDateInSec As Long = 0
    Private _LastTxtFileText As String = ""
    Private _LastDescriptionText As String = ""
    Private _SavedDateTimeOrgStr As String = ""
@@ -33,7 +32,6 @@ Partial Public Class frmMain
    Private _LastMapKmlFile As String = ""
    Private _KmlFilesMade As New List(Of String)
    Private _KMLURL As String = ""
-   Private _JpegQuality As Integer = 100
    Private TempFile As String = ""
 #End Region
 
@@ -286,7 +284,6 @@ Partial Public Class frmMain
       ' Until this flag is set, the Activated handler ignores the command-line argument, so the
       ' image is not shown twice during startup.
       _StartUpReady = True
-      _DataChanged = False
    End Sub
 
    Friend Sub ShowHelpfile(ByVal Bookmark As String)

@@ -329,8 +329,6 @@ Partial Public Class frmMain
             'Tooltips
             ToolTip1.SetToolTip(pnlButtons, RM.GetString("vtxAuthor") & .Artist)
             ToolTip1.SetToolTip(pnlExif, txtCopyright & .Copyright)
-
-            _DataChanged = False
         End With
         EW.Dispose()
 

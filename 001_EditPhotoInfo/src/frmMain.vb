@@ -14,7 +14,6 @@ Partial Public Class frmMain
     ''' Plain file names with no folder part; they resolve against whatever folder they are combined
     ''' with.
     ''' </summary>
-    Private Const slidePageSS3 As String = "slidePageSS3.html"
     Private Const slidePageParSS4 As String = "slidePage.js"
 
     ' Alnums used in albumfile generation
@@ -57,12 +56,6 @@ Partial Public Class frmMain
     ''' </summary>
     Private Const txtIn As String = " in "
     ''' <summary>
-    ''' File dialog filter. The text before '|' is what the user sees, and the text after it is the
-    ''' pattern list, separated by ';'. Another choice would need another description|pattern pair,
-    ''' joined with '|'.
-    ''' </summary>
-    Private Const txtAlbumFilter As String = "Album files *.htm; *.html|*.htm; *.html"
-    ''' <summary>
     ''' The patterns are full file names, not wildcards, so only files named index.htm or index.html
     ''' are listed.
     ''' </summary>
@@ -98,9 +91,6 @@ Partial Public Class frmMain
     ''' index.
     ''' </summary>
     Private _Files() As String
-
-    ' data for calling frmOption
-    Private _DataChanged As Boolean
 
     ' Saves the rebuild date
 
