@@ -491,19 +491,19 @@ Partial Public Class frmMain
     ''' WithPauseButton the script first calls playpause() if the page is not already paused.
     ''' </summary>
     Public Function MakeGoogleMapsLink(ByVal ResPath As String, ByVal PictureFileSpec As String, ByVal WithPauseButton As Boolean) As String
-        Dim linkstring As String = "<a href=" & Chr(34) & "javascript:OpenGoogleMaps()" & Chr(34) & _
-        "><img src=" & Chr(34) & ResPath & "/google-maps.png" & Chr(34) & _
-        " alt=" & Chr(34) & RM.GetString("vtxShowInGoogleMaps") & Chr(34) & _
-        " title=" & Chr(34) & RM.GetString("vtxShowInGoogleMaps") & Chr(34) & _
+        Dim linkstring As String = "<a href=" & ControlChars.Quote & "javascript:OpenGoogleMaps()" & ControlChars.Quote & _
+        "><img src=" & ControlChars.Quote & ResPath & "/google-maps.png" & ControlChars.Quote & _
+        " alt=" & ControlChars.Quote & RM.GetString("vtxShowInGoogleMaps") & ControlChars.Quote & _
+        " title=" & ControlChars.Quote & RM.GetString("vtxShowInGoogleMaps") & ControlChars.Quote & _
         " ></a>"
 
         If WithPauseButton Then
-            linkstring = linkstring & vbCrLf & "<script type=" & Chr(34) & "text/javascript" & Chr(34) & ">" & _
-             " function OpenGoogleMaps() { if (!pause) playpause(); window.open(" & Chr(34) & "@1" & Chr(34) & ", " & Chr(34) & Chr(34) & ",""""); } " & _
+            linkstring = linkstring & vbCrLf & "<script type=" & ControlChars.Quote & "text/javascript" & ControlChars.Quote & ">" & _
+             " function OpenGoogleMaps() { if (!pause) playpause(); window.open(" & ControlChars.Quote & "@1" & ControlChars.Quote & ", " & ControlChars.Quote & ControlChars.Quote & ",""""); } " & _
              "</script>"
         Else
-            linkstring = linkstring & vbCrLf & "<script type=" & Chr(34) & "text/javascript" & Chr(34) & ">" & _
-             " function OpenGoogleMaps() { window.open(" & Chr(34) & "@1" & Chr(34) & ", " & Chr(34) & Chr(34) & ",""""); } " & _
+            linkstring = linkstring & vbCrLf & "<script type=" & ControlChars.Quote & "text/javascript" & ControlChars.Quote & ">" & _
+             " function OpenGoogleMaps() { window.open(" & ControlChars.Quote & "@1" & ControlChars.Quote & ", " & ControlChars.Quote & ControlChars.Quote & ",""""); } " & _
              "</script>"
         End If
         Return linkstring.Replace("@1", GoogleMapsLink(PictureFileSpec))
@@ -563,7 +563,7 @@ Partial Public Class frmMain
         ' the current directory, so the full path is rebuilt from that directory.
         GoogleEarthFile = Path.Combine(My.Computer.FileSystem.CurrentDirectory, GoogleEarthFile)
         _KmlFilesMade.Add(GoogleEarthFile)
-        GoogleEarthFile = Chr(34) & GoogleEarthFile & Chr(34)
+        GoogleEarthFile = ControlChars.Quote & GoogleEarthFile & ControlChars.Quote
         Process.Start(GoogleEarthFile)
     End Sub
 

@@ -237,7 +237,7 @@ Partial Public Class ExtEditCtrl
             Case enInputChar.IntChar
                 MinIndex = txtEditCtrl.Text.IndexOf("-")
                 'BackSpace-> like DELETE; make _validchar(CHR$(8) = true
-                blnvalid = (Char.IsDigit(c) Or c = "-" Or c = Chr(8) Or Char.IsControl(c))
+                blnvalid = (Char.IsDigit(c) Or c = "-" Or c = ControlChars.Back Or Char.IsControl(c))
                 'minimaal een "-" op positie 0.
                 If blnvalid And c = "-" Then
                     ' A '-' is allowed only when the text holds none yet and the caret is at the
@@ -246,19 +246,19 @@ Partial Public Class ExtEditCtrl
                 End If
             Case enInputChar.PosIntChar
                 'BackSpace-> like DELETE; make _validchar(CHR$(8) = true
-                blnvalid = (Char.IsDigit(c) Or c = Chr(8) Or Char.IsControl(c))
+                blnvalid = (Char.IsDigit(c) Or c = ControlChars.Back Or Char.IsControl(c))
             Case enInputChar.PosRealChar, enInputChar.RealChar, enInputChar.CurrencyChar, enInputChar.PosCurrencyChar
                 DecimalIndex = txtEditCtrl.Text.IndexOf(_DecimalSeparator)
                 MinIndex = txtEditCtrl.Text.IndexOf("-")
                 'BackSpace-> like DELETE; make _validchar(CHR$(8) = true
                 If _InputType = enInputChar.RealChar Or _InputType = enInputChar.CurrencyChar Then
-                    blnvalid = (Char.IsDigit(c) Or c = _DecimalSeparator Or c = "-" Or c = Chr(8) Or Char.IsControl(c))
+                    blnvalid = (Char.IsDigit(c) Or c = _DecimalSeparator Or c = "-" Or c = ControlChars.Back Or Char.IsControl(c))
                     'minimaal een "-" op positie 0.
                     If blnvalid And c = "-" Then
                         blnvalid = (MinIndex < 0) And (txtEditCtrl.SelectionStart <= 0)
                     End If
                 Else
-                    blnvalid = (Char.IsDigit(c) Or c = _DecimalSeparator Or c = Chr(8) Or Char.IsControl(c))
+                    blnvalid = (Char.IsDigit(c) Or c = _DecimalSeparator Or c = ControlChars.Back Or Char.IsControl(c))
                 End If
                 'Don't put logic that look for NumberThousandsSeparator, people outside Europe use ','
                 'Decimal point/separator should be single, thousand separator totally useless 
@@ -269,12 +269,12 @@ Partial Public Class ExtEditCtrl
                 End If
             Case enInputChar.EmailAdressChar
                 'BackSpace-> like DELETE; make _validchar(CHR$(8) = true
-                blnvalid = (Char.IsLetterOrDigit(c) Or c = "@" Or c = "." Or c = "_" Or c = "-" Or c = Chr(8) Or Char.IsControl(c))
+                blnvalid = (Char.IsLetterOrDigit(c) Or c = "@" Or c = "." Or c = "_" Or c = "-" Or c = ControlChars.Back Or Char.IsControl(c))
             Case enInputChar.SQLMaskChar
                 blnvalid = Not (c = """" Or c = "'" Or c = "|" Or c = ";")
             Case enInputChar.FileNameChar
                 'BackSpace-> like DELETE; make _validchar(CHR$(8) = true
-                If c = Chr(8) Or Char.IsControl(c) Then Return blnvalid
+                If c = ControlChars.Back Or Char.IsControl(c) Then Return blnvalid
                 For Each InvalidChar As Char In _InvalidFileNameChars
                     If c = InvalidChar Then
                         blnvalid = False
@@ -285,7 +285,7 @@ Partial Public Class ExtEditCtrl
                 blnvalid = Not (c = """" Or c = "|" Or c = ">" Or c = "<" Or c = "/" Or c = ":" Or c = "*" Or c = "?")
             Case enInputChar.PathChar
                 'BackSpace-> like DELETE; make _validchar(CHR$(8) = true
-                If c = Chr(8) Or Char.IsControl(c) Then Return blnvalid
+                If c = ControlChars.Back Or Char.IsControl(c) Then Return blnvalid
                 For Each InvalidChar As Char In _InvalidPathChars
                     If c = InvalidChar Then
                         blnvalid = False
