@@ -152,7 +152,7 @@ Public Class MakePanoramaForm
     End Property
 
     Private Function MakeOnlyPanPicture() As Boolean
-        Dim SuccesInt As Boolean = True
+        Dim Success As Boolean = True
         Dim Exif As New ExifWorks(_PictureFileSpec)
         Dim DstFile As String = IO.Path.Combine(IO.Path.GetDirectoryName(lblDstFile.Text), _PictureFile)
         Dim jsFile As String
@@ -170,18 +170,18 @@ Public Class MakePanoramaForm
             jsFile = IO.Path.GetDirectoryName(_OneSlidePageURL)
             jsFile = IO.Path.Combine(jsFile, slidePageParSS4)
             If IO.File.Exists(jsFile) Then
-                SuccesInt = frmMain.GetSlideImageNames(jsFile, ImgFiles)
-                If SuccesInt Then
+                Success = frmMain.GetSlideImageNames(jsFile, ImgFiles)
+                If Success Then
                     Dim ImgFileSpec As String = IO.Path.GetFileName(PictureFileSpec)
                     ' Image names in slidePage.js are stored as "slides/" plus the file name, with
                     ' spaces written as %20. The lookup only matches in that form.
                     ImgFileSpec = "slides/" & ImgFileSpec
                     ImgFileSpec = ImgFileSpec.Replace(" ", "%20")
                     ImgNr = ImgFiles.IndexOf(ImgFileSpec)
-                    SuccesInt = (ImgNr >= 0)
-                    If SuccesInt Then
-                        SuccesInt = GetDimensions(jsFile, wImg, hImg)
-                        If SuccesInt Then
+                    Success = (ImgNr >= 0)
+                    If Success Then
+                        Success = GetDimensions(jsFile, wImg, hImg)
+                        If Success Then
                             ' Each array line keeps a trailing comma.
                             hImg.Item(ImgNr) = edtHeight.Text & ","
                             ' VB "/" divides in floating point, and assigning to an Integer rounds
@@ -189,8 +189,8 @@ Public Class MakePanoramaForm
                             ' 600*5000/1200 = 2500.
                             PanImgWidth = CInt(edtHeight.Text) * Exif.Width / Exif.Height
                             wImg.Item(ImgNr) = PanImgWidth.ToString & ","
-                            SuccesInt = UpdateDimensionsInJsFile(jsFile, wImg, hImg)
-                            If SuccesInt Then
+                            Success = UpdateDimensionsInJsFile(jsFile, wImg, hImg)
+                            If Success Then
                                 If chkShowInBrowser.Checked Then
                                     If chkNoPanWebPage.Checked Then
                                         With New frmWebBrowser()
@@ -216,7 +216,7 @@ Public Class MakePanoramaForm
             Else
                 MsgBox("MakeOnlyPanPicture: The js file does not exist: " & jsFile)
             End If
-            Return SuccesInt
+            Return Success
         End If
     End Function
 
@@ -834,11 +834,11 @@ Public Class MakePanoramaForm
             Else
                 KmlFileName = frmMain.MakeGoogleEarthFile(Exif, DstFile.Replace(".html", ".kml"))
             End If
-            Dim HTML_LINK1 As String
-            HTML_LINK1 = "<a href=""javascript:OpenGoogleEarth()""><img src="""
-            HTML_LINK1 = HTML_LINK1 & _resPath & "/google-earth.png"" alt=""" & RM.GetString("vtxShowInGoogleEarth") & """ title=""" & RM.GetString("vtxShowInGoogleEarth") & """></a>"
-            HTML_LINK1 = HTML_LINK1 & vbCrLf & "<script type=""text/javascript""> function OpenGoogleEarth() { window.open(""@1"", """",""""); } </script>"
-            NewStr = HTML_LINK1.Replace("@1", KmlFileName)
+            Dim HtmlLink As String
+            HtmlLink = "<a href=""javascript:OpenGoogleEarth()""><img src="""
+            HtmlLink = HtmlLink & _resPath & "/google-earth.png"" alt=""" & RM.GetString("vtxShowInGoogleEarth") & """ title=""" & RM.GetString("vtxShowInGoogleEarth") & """></a>"
+            HtmlLink = HtmlLink & vbCrLf & "<script type=""text/javascript""> function OpenGoogleEarth() { window.open(""@1"", """",""""); } </script>"
+            NewStr = HtmlLink.Replace("@1", KmlFileName)
             ' This closes the current table cell and opens a 60px one, so [G] must sit inside a td
             ' in the template.
             NewStr = NewStr & "</td>" & vbCrLf & "<td style=""width:60px"">" & frmMain.MakeGoogleMapsLink(_resPath, PictureFileSpec, False)

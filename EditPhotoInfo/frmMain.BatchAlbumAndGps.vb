@@ -28,8 +28,8 @@ Partial Public Class frmMain
         Dim ValidExifData As Boolean = False
         Dim HasChanged As Boolean
         Dim ExtStr As String = ""
-        Dim Changing1 As Boolean = chkRemoveUnwantedText.Checked Or chkChangeAuthor.Checked Or chkChangeCopyright.Checked
-        Dim LogStr1 As String = ""
+        Dim ChangingAux As Boolean = chkRemoveUnwantedText.Checked Or chkChangeAuthor.Checked Or chkChangeCopyright.Checked
+        Dim LogStr As String = ""
         Dim Fail As Boolean = False
         Dim DescrLength As Integer = 0
         '___________________________begin van code
@@ -37,32 +37,32 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        If rbAddNothing.Checked And Not chkChangeFileDate.Checked And Not Changing1 Then
+        If rbAddNothing.Checked And Not chkChangeFileDate.Checked And Not ChangingAux Then
             MsgBox(RM.GetString("vtxNothingToDo"),
                    MsgBoxStyle.Information)
             Exit Sub
         End If
         If rbAddNothing.Checked And chkChangeFileDate.Checked Then
-            LogStr1 = RM.GetString("vtxDatumOnly")
+            LogStr = RM.GetString("vtxDatumOnly")
         ElseIf chkChangeFileDate.Checked And Not rbAddNothing.Checked Then
-            LogStr1 = RM.GetString("vtxDatumAndFilename")
+            LogStr = RM.GetString("vtxDatumAndFilename")
         ElseIf Not rbAddNothing.Checked And Not chkChangeFileDate.Checked Then
-            LogStr1 = RM.GetString("vtxFileNameOnly")
+            LogStr = RM.GetString("vtxFileNameOnly")
         End If
 
-        If Changing1 Then
-            If LogStr1.Length > 0 Then
-                LogStr1 = String.Format("{0}{1}{2}", LogStr1, RM.GetString("vtxAnd"), RM.GetString("vtxAux"))
+        If ChangingAux Then
+            If LogStr.Length > 0 Then
+                LogStr = String.Format("{0}{1}{2}", LogStr, RM.GetString("vtxAnd"), RM.GetString("vtxAux"))
             Else
-                LogStr1 = RM.GetString("vtxAux")
+                LogStr = RM.GetString("vtxAux")
             End If
         End If
 
         ' Confirmation is only asked for more than 51 files. UBound + 1 is the file count shown in
         ' the message.
         If UBound(_Files) > 50 Then
-            LogStr1 = String.Format(RM.GetString("vtxCorrectAllFiles"), LogStr1, UBound(_Files) + 1)
-            If MsgBox(LogStr1, MsgBoxStyle.OkCancel Or MsgBoxStyle.Information) <> MsgBoxResult.Ok Then
+            LogStr = String.Format(RM.GetString("vtxCorrectAllFiles"), LogStr, UBound(_Files) + 1)
+            If MsgBox(LogStr, MsgBoxStyle.OkCancel Or MsgBoxStyle.Information) <> MsgBoxResult.Ok Then
                 Exit Sub
             End If
         End If
@@ -185,15 +185,15 @@ Partial Public Class frmMain
                     DateTimeChanged = File.GetLastWriteTime(_Files(FileNr))
                     ' Only a different time is written, so unchanged files produce no log line.
                     If DateTimeOrg <> DateTimeChanged Then
-                        LogStr1 = ""
+                        LogStr = ""
                         Try
                             File.SetLastWriteTime(_Files(FileNr), DateTimeOrg)
                         Catch ex As Exception
-                            LogStr1 = String.Format(RM.GetString("vtxErrorLastWriteTime"), ScreenMsg, DateTimeOrg) & vbNewLine & ex.Message
-                            MsgBox(LogStr1, MsgBoxStyle.OkOnly)
+                            LogStr = String.Format(RM.GetString("vtxErrorLastWriteTime"), ScreenMsg, DateTimeOrg) & vbNewLine & ex.Message
+                            MsgBox(LogStr, MsgBoxStyle.OkOnly)
                         End Try
-                        If LogStr1.Length > 0 Then
-                            LogLine(LogStr1)
+                        If LogStr.Length > 0 Then
+                            LogLine(LogStr)
                         Else
                             LogLine(String.Format(RM.GetString("vtxLastWriteDate"), ScreenMsg, DateTimeChanged, DateTimeOrg))
                         End If
@@ -312,7 +312,7 @@ Partial Public Class frmMain
         Dim HtmlFileSpec As String = ""
         Dim ResPath As String = ""
         Dim imgFileSpec As String = ""
-        Dim NotExpectedImage As String = Path.GetFileName(_Files(_Index))
+        Dim PhotoName As String = Path.GetFileName(_Files(_Index))
         Dim SlideImgNames As New Specialized.StringCollection
         Dim SlideShowScriptFile As String = ""
         Dim MakeSlideShowPage As Boolean = True
@@ -323,7 +323,7 @@ Partial Public Class frmMain
 
         ' An album page with a valid index is the normal path. Otherwise, only choosing the
         ' current photo itself can lead to a single test page.
-        If Not ValidAlbumFolder(NotExpectedImage, imgFileSpec, HtmlFileSpec) Then
+        If Not ValidAlbumFolder(PhotoName, imgFileSpec, HtmlFileSpec) Then
             If imgFileSpec = _Files(_Index) Then
                 If MsgBox(RM.GetString("vtxTestpanorama"), MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then
                     MakeSlideShowPage = False
@@ -360,13 +360,13 @@ Partial Public Class frmMain
 
             If GetSlideImageNames(SlideShowScriptFile, SlideImgNames) Then
                 ' Looks the image up as is, then with spaces written as %20, then under "slides/".
-                Dim FileIdsIndex As Integer = SlideImgNames.IndexOf(NotExpectedImage)
+                Dim FileIdsIndex As Integer = SlideImgNames.IndexOf(PhotoName)
                 If FileIdsIndex < 0 Then
-                    NotExpectedImage = NotExpectedImage.Replace(" ", "%20")
-                    FileIdsIndex = SlideImgNames.IndexOf(NotExpectedImage)
+                    PhotoName = PhotoName.Replace(" ", "%20")
+                    FileIdsIndex = SlideImgNames.IndexOf(PhotoName)
                 End If
                 If FileIdsIndex < 0 Then
-                    FileIdsIndex = SlideImgNames.IndexOf("slides/" & NotExpectedImage)
+                    FileIdsIndex = SlideImgNames.IndexOf("slides/" & PhotoName)
                     If Not (ResPath.IndexOf("http://") = 0 Or ResPath.IndexOf("/") = 0) Then
                         ResPath = "../" & ResPath
                     End If
@@ -375,7 +375,7 @@ Partial Public Class frmMain
                 End If
 
                 If FileIdsIndex < 0 Then
-                    ShowAndLogLine("WebPageMade error, not found: " & NotExpectedImage)
+                    ShowAndLogLine("WebPageMade error, not found: " & PhotoName)
                     Return False
                 Else
                     MakeFile.PhotoIndex = _Index
@@ -560,7 +560,7 @@ Partial Public Class frmMain
         Dim GoogleEarthPossible As Boolean = False
         Dim SelectAlbum As Boolean = True
         Dim ResFolder As String = ""
-        Dim oneResPath1 As String
+        Dim OneResPath As String
         Dim CanContinue As Boolean = True
         Dim ResPath As String = ""
         '_________________________________________
@@ -573,7 +573,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        oneResPath1 = ""
+        OneResPath = ""
         ' A disabled server option cannot stay checked.
         If Not chkUseServer.Enabled And chkUseServer.Checked Then
             chkUseServer.Checked = False
@@ -593,8 +593,8 @@ Partial Public Class frmMain
                 Me.Cursor = Cursors.WaitCursor
                 txtMemo.Clear()
 
-                If oneResPath1.Length > 0 And Not GoogleEarthPossible Then
-                    LogLine(String.Format(RM.GetString("vtxStartLinkAdding"), oneResPath1, My.Settings.AlbumFolder))
+                If OneResPath.Length > 0 And Not GoogleEarthPossible Then
+                    LogLine(String.Format(RM.GetString("vtxStartLinkAdding"), OneResPath, My.Settings.AlbumFolder))
                     txtMemo.AppendText(vbNewLine)
                     For FileIndex = 0 To UBound(_Files)
                         ImgFileName = Path.GetFileName(_Files(FileIndex))
@@ -678,8 +678,8 @@ Partial Public Class frmMain
         Dim Lon As Double
         Dim i As Integer = 0
         Dim TimeDiff As TimeSpan
-        Dim ExpTime2 As Date
-        Dim TimeDiffSec As Double
+        Dim PointTime As Date
+        Dim Fraction As Double
 
         '-------------------------------
         ExpDateTime = ExpDateTime.AddSeconds(-CInt(edtGpsOffset.Text))
@@ -695,7 +695,7 @@ Partial Public Class frmMain
             End While
             ' A photo at the time of the first point lies in the gap that this point begins.
             If i = 0 Then i = 1
-            ExpTime2 = _TrackPoints(i).Time
+            PointTime = _TrackPoints(i).Time
             TimeDiff = _TrackPoints(i).Time.Subtract(_TrackPoints(i - 1).Time)
             If TimeDiff.TotalSeconds = 0 Then
                 ' Points with the same time stamp are skipped, so the position falls back to the
@@ -711,9 +711,9 @@ Partial Public Class frmMain
                 ' Linear interpolation between the two surrounding points. Example: points at
                 ' 10:00:00 with lat 52.0 and 10:00:10 with lat 52.1, photo at 10:00:04, fraction 4
                 ' / 10 = 0.4, so lat = 52.04.
-                TimeDiffSec = ExpDateTime.Subtract(_TrackPoints(i - 1).Time).TotalSeconds / TimeDiff.TotalSeconds
-                Lat = _TrackPoints(i - 1).Lat + TimeDiffSec * (_TrackPoints(i).Lat - _TrackPoints(i - 1).Lat)
-                Lon = _TrackPoints(i - 1).Lon + TimeDiffSec * (_TrackPoints(i).Lon - _TrackPoints(i - 1).Lon)
+                Fraction = ExpDateTime.Subtract(_TrackPoints(i - 1).Time).TotalSeconds / TimeDiff.TotalSeconds
+                Lat = _TrackPoints(i - 1).Lat + Fraction * (_TrackPoints(i).Lat - _TrackPoints(i - 1).Lat)
+                Lon = _TrackPoints(i - 1).Lon + Fraction * (_TrackPoints(i).Lon - _TrackPoints(i - 1).Lon)
             End If
 
             ' And evaluates both calls, so latitude and longitude are both set before the result
@@ -724,7 +724,7 @@ Partial Public Class frmMain
             LogLine(String.Format(RM.GetString("vtxGpsAddedExt"),
                                   Path.GetFileName(EW.FileSpec),
                                   ExpDateTime.ToString,
-                                  ExpTime2, Lat, Lon))
+                                  PointTime, Lat, Lon))
             Return True
         End If
         Return False
@@ -777,7 +777,7 @@ Partial Public Class frmMain
 
     Public Function TrackpointsRead(gpxFileSpec As String) As Integer
         Dim gpxReader As New XmlTextReader(gpxFileSpec)
-        Dim countPoint As String = ""
+        Dim CoordStr As String = ""
         Dim TimeFound As Boolean = False
         Dim InTrkPt As Boolean = False
         Dim newTrackPoint As Boolean = True
@@ -807,10 +807,10 @@ Partial Public Class frmMain
                             ' second as longitude. The dot is swapped for the current culture's
                             ' separator because CDbl parses by culture, so "52.1234" becomes
                             ' "52,1234" where the comma is the separator.
-                            countPoint = .GetAttribute(0).Replace(".", nfi.NumberDecimalSeparator)
-                            _TrackPoints(_NrTrackPoints - 1).Lat = CDbl(countPoint)
-                            countPoint = .GetAttribute(1).Replace(".", nfi.NumberDecimalSeparator)
-                            _TrackPoints(_NrTrackPoints - 1).Lon = CDbl(countPoint)
+                            CoordStr = .GetAttribute(0).Replace(".", nfi.NumberDecimalSeparator)
+                            _TrackPoints(_NrTrackPoints - 1).Lat = CDbl(CoordStr)
+                            CoordStr = .GetAttribute(1).Replace(".", nfi.NumberDecimalSeparator)
+                            _TrackPoints(_NrTrackPoints - 1).Lon = CDbl(CoordStr)
                             InTrkPt = True
                         ' Only a time inside a trkpt counts, so a metadata time is ignored.
                         ElseIf .Name = "time" And InTrkPt Then

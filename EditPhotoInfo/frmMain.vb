@@ -5,8 +5,6 @@ Imports System.Resources
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    'Main Window 3: Aangepast opties window
-
     '---------------------------------------------
     'Strings 
     Private Const GoogleComment As String = "<!-- Google -->"
@@ -75,11 +73,6 @@ Partial Public Class frmMain
     ''' </summary>
     Private _TrackPoints() As TrackPoint
 
-    '-----------------------------------------------
-    ' full screen
-
-    ' Copied properties
-
     ' Folders
     Private _WorkingDir As String
     Private _StartupDir As String
@@ -92,20 +85,6 @@ Partial Public Class frmMain
     ''' </summary>
     Private _Files() As String
 
-    ' Saves the rebuild date
-
-    ' Saves text file info
-
-    ' Saves textbox contents for restoring
-    ' purposes when the textbox is changed
-    ' but the change is not confirmed by the
-    ' customer
-
-    ' Startup check
-
-    ' Used for first startup purpose or first
-    ' startup of a new picture
-
     ' Make picture fit in picturebox
     ''' <summary>
     ''' Declared as Single so ratios such as 4:3 keep their fraction (1.333...) instead of being
@@ -113,25 +92,11 @@ Partial Public Class frmMain
     ''' </summary>
     Private _AspectRatio As Single 'picture aspectratio
 
-    ' Check if picture loading failed
     ''' <summary>
     ''' Set and cleared from key events. If a key-up is missed, the flag stays set and the next
     ''' action still sees the key as held down.
     ''' </summary>
     Private _CtrlKeyDown As Boolean
 
-    '-----------------------------------------------
-    ' Logging to file
-
-    ' Copyright, Author, Description
     Private _AddToFileName As enuAddToFileName
-
-    ' Filename extension
-
-    '-------------------------------------------------------
-    ' Google earth
-
-    '-------------------------------------------------------
-
-    ' Tracklog
 End Class
