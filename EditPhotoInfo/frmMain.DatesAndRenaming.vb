@@ -7,7 +7,7 @@ Partial Public Class frmMain
         Dim EW As ExifWorks = Nothing
         Dim n As Integer
         Dim Diff As Long = 0
-        Dim FileName, FName, ext As String
+        Dim OldDateStr, FName, ext As String
         Dim NewDateStr As String
         Dim NewDateStrPartsValid, OkToChange As Boolean
         Dim DateTimeCurrent, DateTimeNew As DateTime
@@ -44,13 +44,13 @@ Partial Public Class frmMain
                             End Try
                         End If
                         If OkToChange Then
-                            ' FileName holds the old date string here, kept for the log line.
-                            FileName = EW.DateTimeOrgStr
+                            ' The old date string is kept for the log line.
+                            OldDateStr = EW.DateTimeOrgStr
                             ' NewDateStrPartsValid starts True and is cleared only once the
                             ' shifted date has been formatted. While it stays True, the file is
                             ' left unchanged and EW is disposed.
                             NewDateStrPartsValid = True
-                            If ExifWorks.ValidDateTimeStringConverted(FileName, DateTimeCurrent) Then
+                            If ExifWorks.ValidDateTimeStringConverted(OldDateStr, DateTimeCurrent) Then
                                 Try
                                     ' AddSeconds throws when the result leaves the DateTime range.
                                     ' The message is shown and the file is skipped.
@@ -73,7 +73,7 @@ Partial Public Class frmMain
                                     ' Cancel on a save error stops the whole run.
                                     If Abort Then Exit For
                                 Else
-                                    LogLine(String.Format(RM.GetString("vtxNewExpdate2"), FName, FileName, NewDateStr))
+                                    LogLine(String.Format(RM.GetString("vtxNewExpdate2"), FName, OldDateStr, NewDateStr))
                                 End If
                             End If
                         End If
@@ -126,7 +126,7 @@ Partial Public Class frmMain
         End If
 
         ' Changed is True here when the extension already has the wanted case. Nothing is touched
-        ' then, and the function returns False with UsedFilename empty.
+        ' then, and the function returns True with UsedFilename empty.
         Changed = Path.GetExtension(OrgFileSpec) = NewExt
         UsedFilename = ""
         If Not Changed Then

@@ -42,20 +42,19 @@ Partial Public Class frmMain
 #Region " Log file operations "
 
    Private Sub OpenLogFile()
-      Dim LogFileExists As Boolean
+      Dim NewLogFile As Boolean
       With _LogFileObj
          .FileSpec = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\" & "WelrezaSoftware" & "\" & _
                      System.IO.Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName) & ".log"
-         ' True when .LogFileExists() returned False; the program line below is then written only
-         ' in that case.
-         LogFileExists = Not .LogFileExists()
+         ' The program line below is written only into a new log file.
+         NewLogFile = Not .LogFileExists()
          If Not .LogFileOpened Then
             MsgBox(String.Format(RM.GetString("vtxOpenLogFileError"), .FileSpec), MsgBoxStyle.Exclamation)
             ' With StopOutput set, LogLine still writes to the memo box but no longer to the file.
             .StopOutput = True
          Else
             My.Settings.LastLogFile = .FileSpec
-            If LogFileExists Then
+            If NewLogFile Then
                .LogLine("Program: " & vbCrLf & Application.ExecutablePath)
             End If
          End If
@@ -151,7 +150,7 @@ Partial Public Class frmMain
          Me.WindowState = FormWindowState.Maximized
       Else
          Me.WindowState = FormWindowState.Normal
-         Me.Size = New Size(CInt(My.Settings.FormWidth), CInt(My.Settings.FormHeight))
+         Me.Size = New Size(My.Settings.FormWidth, My.Settings.FormHeight)
       End If
       _FormWasMaximized = My.Settings.FormIsMaximized
 
