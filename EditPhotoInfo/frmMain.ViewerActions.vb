@@ -411,7 +411,7 @@ Partial Public Class frmMain
     Private Function ValidOrUnChangedDescrInput() As Boolean
         ' Always returns True, so a failed description save never blocks the pending action.
         Dim msg As String
-        Dim ReloadDisabled As Boolean = False
+        Dim Abort As Boolean = False
 
         'Compare the lastly used description with current description string
         If String.Compare(edtDescr.Text, _LastDescriptionText, False) <> 0 Then
@@ -428,7 +428,7 @@ Partial Public Class frmMain
             Dim EW As New ExifWorks(_Files(_Index))
             EW.Description = edtDescr.Text
 
-            If ExifDataSavedWhilePictureDisplayed(EW, _Files(_Index), True, ReloadDisabled) Then
+            If ExifDataSavedWhilePictureDisplayed(EW, _Files(_Index), True, Abort) Then
                 _LastDescriptionText = edtDescr.Text
                 LogLine(msg)
             End If
@@ -442,7 +442,7 @@ Partial Public Class frmMain
     Private Function ValidOrUnChangedDateTimeInput(ByVal ReloadImage As Boolean) As Boolean
         Dim ReturnValue As Boolean = True
         Dim msg As String
-        Dim ReloadDisabled As Boolean = False
+        Dim Abort As Boolean = False
         Dim cursorStart As Integer
         Dim cursorEnd As Integer
 
@@ -463,7 +463,7 @@ Partial Public Class frmMain
                 EW.DateTimeOrgStr = mtbExpDate.Text
 
                 'Saving exifdata needs to close and dispose the bitmap
-                If Not ExifDataSavedWhilePictureDisplayed(EW, _Files(_Index), ReloadImage, ReloadDisabled) Then
+                If Not ExifDataSavedWhilePictureDisplayed(EW, _Files(_Index), ReloadImage, Abort) Then
                     ' The baseline is updated whether or not the save succeeded, so the same edit
                     ' is not prompted for again.
                     _LastDateTimeText = mtbExpDate.Text
@@ -533,7 +533,7 @@ Partial Public Class frmMain
     Function FileReNamed(ByVal ReloadImage As Boolean) As Boolean
         Dim NewFileName As String               'Filename without path
         Dim NewFullFileName As String           'Filename with path
-        Dim ReloadDisabled As Boolean = False
+        Dim Result As Boolean = False
 
         'Compose filename from different parts
         NewFileName = edtFile.Text & Path.GetExtension(_Files(_Index))
@@ -547,20 +547,20 @@ Partial Public Class frmMain
         Catch ex As Exception
             If MsgBox(String.Format(RM.GetString("vtxInvChars"), NewFileName), MsgBoxStyle.YesNo + MsgBoxStyle.Critical, RM.GetString("vtxInvalidEntry")) = MsgBoxResult.No Then
                 edtFile.Text = _LastTxtFileText
-                ReloadDisabled = True
+                Result = True
             Else
                 edtFile.Focus()
             End If
             ' True when the user reverted the name, False when the user chose to fix it. False
             ' cancels the pending action.
-            Return ReloadDisabled
+            Return Result
         End Try
 
         'Check if file already exists
         If My.Computer.FileSystem.FileExists(NewFullFileName) Then
             If MsgBox(String.Format(RM.GetString("vtxFileExistsAlready"), NewFullFileName), MsgBoxStyle.YesNo + MsgBoxStyle.Critical, RM.GetString("vtxInvalidEntry")) = MsgBoxResult.No Then
                 edtFile.Text = _LastTxtFileText
-                ReloadDisabled = True
+                Result = True
             Else
                 edtFile.Focus()
             End If
@@ -585,7 +585,7 @@ Partial Public Class frmMain
                     ImageShowed()
                 End If
 
-                ReloadDisabled = True
+                Result = True
 
                 'Show success
                 LogLine(msg)
@@ -594,11 +594,11 @@ Partial Public Class frmMain
                 'Show any error
                 MsgBox(ex.Message)
                 ' A failed rename returns False, which cancels the pending action.
-                ReloadDisabled = False
+                Result = False
             End Try
         End If
 
-        Return ReloadDisabled
+        Return Result
     End Function
 
 
