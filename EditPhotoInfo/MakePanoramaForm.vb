@@ -776,7 +776,7 @@ Public Class MakePanoramaForm
                 End If
                 JsFileUpdated = AddPanFileLinkToJsFile(jsFile, panFiles)
             End If
-            ' It stays False when GetPanFiles fails.
+            ' JsFileUpdated stays False when GetPanFiles fails.
             If JsFileUpdated = False Then
                 Exit Sub
             End If
